@@ -89,6 +89,93 @@ Public Class AwGraphBuild
 
 #End Region
 
+#Region " Constructor "
+    ''' <summary>
+    ''' Takes the panel to draw on, sets the defaults, wires the panel's events and draws the
+    ''' first, empty page.
+    ''' </summary>
+    Public Sub New(ByVal displayPanel As PictureBox)
+        _displayPanel = displayPanel
+
+        ' Property(Common)
+        _crossBorder = True
+        _maxValue = 100.0F
+        _minValue = -100.0F
+        _baseValue = 0.0F
+        _pageBreakInterval = 100
+        _valueScaleLineInterval = 20.0F
+        _valueLabelInterval = 20.0F
+        _itemScaleLineInterval = 10
+        _itemLabelInterval = 10
+        _plotAreaMarginLeft = 50
+        _plotAreaMarginRight = 50
+        _plotAreaMarginTop = 50
+        _plotAreaMarginBottom = 50
+        _valueLabelGap = 10
+        _itemLabelGap = 10
+        _plotAreaBorderLineWidth = 2
+        _valueBaseLineWidth = 1
+        _valueScaleLineWidth = 1
+        _itemScaleLineWidth = 1
+        _seriesLineWidth = 1
+        _markerSize = New Size(3, 3)
+        _valueLabelFont = DefaultFont
+        _itemLabelFont = DefaultFont
+        _graphAreaBackColor = Color.White
+        _plotAreaBackColor = Color.White
+        _plotAreaBorderLineColor = Color.Gray
+        _valueBaseLineColor = Color.Gray
+        _valueScaleLineColor = Color.LightGray
+        _itemScaleLineColor = Color.LightGray
+        _valueLabelColor = Color.Black
+        _itemLabelColor = Color.Black
+        _seriesDefaultColor = Color.Black
+
+        ' Property(ReadOnly), Data(Array)
+        _seriesCount = 1
+        _paperSize = New SizeF(297.0F, 210.0F)
+        _usePrintSettings = False
+        _printSettings = New AwPrintSettings
+        _printSettings_sync = New AwPrintSettings
+        _dataArrayLen = DATA_ARRAY_LEN_DEFAULT
+        _itemIndexPixelTolerance = 2
+        _graphPrintLocation = New PointF(0.0F, 0.0F)
+        _graphPrintSize = New SizeF(100.0F, 50.0F)
+
+        ' The popup label is a child of the panel, so its position is in panel coordinates.
+        _popupInfoLabel = New Windows.Forms.Label
+        _popupInfoLabel.BorderStyle = BorderStyle.FixedSingle
+        _popupInfoLabel.BackColor = Color.LightYellow
+        _popupInfoLabel.TextAlign = ContentAlignment.MiddleCenter
+        _popupInfoLabel.Visible = False
+        _displayPanel.Controls.Add(_popupInfoLabel)
+
+        AddHandler _displayPanel.SizeChanged, AddressOf displayPanel_SizeChanged
+        AddHandler _displayPanel.BackColorChanged, AddressOf displayPanel_BackColorChanged
+        AddHandler _displayPanel.MouseMove, AddressOf displayPanel_MouseMove
+        AddHandler _displayPanel.MouseDown, AddressOf displayPanel_MouseDown
+
+        ' 共通
+        _formatLeft = New StringFormat(StringFormatFlags.NoClip)
+        _formatLeft.Alignment = StringAlignment.Near
+        _formatCenter = New StringFormat(StringFormatFlags.NoClip)
+        _formatCenter.Alignment = StringAlignment.Center
+        _formatRight = New StringFormat(StringFormatFlags.NoClip)
+        _formatRight.Alignment = StringAlignment.Far
+        _formatMiddleLeft = New StringFormat(_formatLeft)
+        _formatMiddleLeft.LineAlignment = StringAlignment.Center
+        _formatMiddleCenter = New StringFormat(_formatCenter)
+        _formatMiddleCenter.LineAlignment = StringAlignment.Center
+        _formatMiddleRight = New StringFormat(_formatRight)
+        _formatMiddleRight.LineAlignment = StringAlignment.Center
+
+        ' Data must exist before drawing, and the bitmap before drawGraphDisplayPanel uses it.
+        dataInitialize()
+        displayPanelInitialize()
+        drawGraphDisplayPanel()
+    End Sub
+#End Region
+
 #Region " Property(Public) "
     Public Property CrossBorder() As Boolean
         Get
@@ -1139,9 +1226,9 @@ Public Class AwGraphBuild
         Dim valueLabelInterval As Decimal = ToDecimal(_valueLabelInterval)
 
         ' ValueLabel
-        upPageCount = Floor(System.Convert.ToDouble((upValue - baseValue) / valueLabelInterval))
+        upPageCount = Math.Floor(System.Convert.ToDouble((upValue - baseValue) / valueLabelInterval))
         ' Abs keeps the count positive, since BaseValue never lies below MinValue.
-        downPageCount = Floor(System.Convert.ToDouble(Abs(downValue - baseValue) / valueLabelInterval))
+        downPageCount = Math.Floor(System.Convert.ToDouble(Abs(downValue - baseValue) / valueLabelInterval))
 
         For pageIndex = 0 To upPageCount
             drawLabels_ValueLabel(g, System.Convert.ToSingle(baseValue + valueLabelInterval * pageIndex))

@@ -1,0 +1,87 @@
+using System;
+using System.Diagnostics;
+using System.IO;
+using System.Reflection;
+using System.Windows.Forms;
+
+namespace Tests
+{
+	/// <summary>
+	/// Runs a test's scenario as the program of a folder laid out like bin/, so that
+	/// Application.StartupPath is that folder, and hands back what the scenario printed.
+	/// </summary>
+	public static class Program
+	{
+		public static readonly string Bin = Path.GetFullPath(Path.Combine(
+			Path.GetDirectoryName(typeof(Program).Assembly.Location), "../../../bin"));
+
+		/// <summary>A new folder holding the given files of bin/ (or empty stand-ins for names bin/ lacks) and this program.</summary>
+		public static string Folder(params string[] files)
+		{
+			string dir = Path.Combine(Path.GetTempPath(), "netgraph-" + Guid.NewGuid().ToString("N"));
+			Directory.CreateDirectory(dir);
+			foreach (string f in Directory.GetFiles(Bin, "*.dll"))
+				File.Copy(f, Path.Combine(dir, Path.GetFileName(f)));
+			string self = typeof(Program).Assembly.Location;
+			File.Copy(self, Path.Combine(dir, Path.GetFileName(self)));
+			foreach (string f in files)
+			{
+				string src = Path.Combine(Bin, f);
+				if (File.Exists(src)) File.Copy(src, Path.Combine(dir, f), true);
+				else File.WriteAllText(Path.Combine(dir, f), "");
+			}
+			return dir;
+		}
+
+		/// <summary>Runs scenario in folder dir under Mono and returns its output.</summary>
+		public static string Run(string dir, string scenario)
+		{
+			var psi = new ProcessStartInfo("mono", "--debug " + Path.GetFileName(typeof(Program).Assembly.Location) + " " + scenario)
+			{ WorkingDirectory = dir, UseShellExecute = false, RedirectStandardOutput = true, RedirectStandardError = true };
+			psi.EnvironmentVariables["MONO_IOMAP"] = "all";
+			using (Process p = Process.Start(psi))
+			{
+				string output = p.StandardOutput.ReadToEnd();
+				string error = p.StandardError.ReadToEnd();
+				p.WaitForExit();
+				if (p.ExitCode != 0) throw new Exception(scenario + " failed: " + output + error);
+				return output;
+			}
+		}
+
+		public static object Field(object o, string name)
+		{
+			return o.GetType().GetField(name, BindingFlags.NonPublic | BindingFlags.Instance).GetValue(o);
+		}
+
+		public static object Call(object o, string name, params object[] args)
+		{
+			return o.GetType().GetMethod(name, BindingFlags.NonPublic | BindingFlags.Instance).Invoke(o, args);
+		}
+
+		[STAThread]
+		static void Main(string[] args)
+		{
+			switch (args[0])
+			{
+				case "start": StartScenario(); break;
+			}
+		}
+
+		/// <summary>Opens the launcher and prints each radio button and what it shows.</summary>
+		static void StartScenario()
+		{
+			var form = new Start.FormMain();
+			form.Show();
+			Application.DoEvents();
+			foreach (string name in new[] { "radioGrade1", "radioGrade2", "radioGrade3", "radioLanguage1", "radioLanguage2", "radioLanguage3", "radioLanguage4", "radioLanguage5" })
+			{
+				var radio = (RadioButton)Field(form, name);
+				Console.WriteLine(name + (radio.Enabled ? " enabled" : " disabled") + (radio.Checked ? " checked" : ""));
+			}
+			Console.WriteLine("run " + ((Button)Field(form, "buttonRun")).Enabled);
+			Console.WriteLine("info " + ((TextBox)Field(form, "textInfo")).Text.Replace("\r\n", "|"));
+			form.Close();
+		}
+	}
+}
