@@ -142,14 +142,17 @@ Public Class VbnEditionTests
         Dim g As AwGraph = Graph(frm)
         g.PageBreakInterval = 10
         g.SetValue(24, 0, 10.0F, False)
-        For Each style As String In {"radioPreview1", "radioPreview2"}
-            CType(Field(frm, style), RadioButton).Checked = True
+        ' Style 1 shows a chart a page, style 2 two charts a page.
+        For Each style As KeyValuePair(Of String, Integer) In {New KeyValuePair(Of String, Integer)("radioPreview1", 3), New KeyValuePair(Of String, Integer)("radioPreview2", 2)}
+            CType(Field(frm, style.Key), RadioButton).Checked = True
             Click(frm, "buttonPreview_Click")
             Dim preview As Form = Application.OpenForms(Application.OpenForms.Count - 1)
             Dim control As AwPrintPreview = CType(Field(preview, "awPrintPreview1"), AwPrintPreview)
-            Assert.Equal(3, control.PageCount)
+            Assert.Equal(style.Value, control.PageCount)
             control.MoveLastPage()
-            Assert.Equal(3, control.PageNumber)
+            Assert.Equal(style.Value, control.PageNumber)
+            control.PreviewScale = 9.0F
+            Assert.Equal(5.0F, control.PreviewScale)
             preview.Close()
         Next
         frm.Dispose()
