@@ -20,8 +20,9 @@ namespace Tests
 		{
 			string dir = Path.Combine(Path.GetTempPath(), "netgraph-" + Guid.NewGuid().ToString("N"));
 			Directory.CreateDirectory(dir);
-			foreach (string f in Directory.GetFiles(Bin, "*.dll"))
-				File.Copy(f, Path.Combine(dir, Path.GetFileName(f)));
+			foreach (string pattern in new[] { "*.dll", "*.so", "*.exe.config" })
+				foreach (string f in Directory.GetFiles(Bin, pattern))
+					File.Copy(f, Path.Combine(dir, Path.GetFileName(f)));
 			string self = typeof(Program).Assembly.Location;
 			File.Copy(self, Path.Combine(dir, Path.GetFileName(self)));
 			foreach (string f in files)

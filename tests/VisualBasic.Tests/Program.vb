@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Linq
 Imports System.Reflection
 
 Namespace Tests
@@ -61,11 +62,16 @@ Public Module Program
     Public Function Folder(ByVal ParamArray files() As String) As String
         Dim dir As String = Path.Combine(Path.GetTempPath(), "netgraph-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(dir)
-        For Each f As String In Directory.GetFiles(Bin, "*.dll")
-            File.Copy(f, Path.Combine(dir, Path.GetFileName(f)))
+        For Each pattern As String In {"*.dll", "*.so", "*.exe.config"}
+            For Each f As String In Directory.GetFiles(Bin, pattern)
+                File.Copy(f, Path.Combine(dir, Path.GetFileName(f)))
+            Next
         Next
         Dim self As String = GetType(Program).Assembly.Location
         File.Copy(self, Path.Combine(dir, Path.GetFileName(self)))
+        For Each f As String In Directory.GetFiles(Path.GetDirectoryName(self), "xunit.*.dll")
+            File.Copy(f, Path.Combine(dir, Path.GetFileName(f)))
+        Next
         For Each f As String In files
             If File.Exists(Path.Combine(Bin, f)) Then
                 File.Copy(Path.Combine(Bin, f), Path.Combine(dir, f), True)
@@ -95,6 +101,76 @@ Public Module Program
 
     <STAThread>
     Public Sub Main(ByVal args() As String)
+        Select Case args(0)
+            Case "settings" : SettingsScenario()
+            Case "print" : PrintScenario(args(1))
+        End Select
+    End Sub
+
+    ''' <summary>Changes settings and a preview window, closes both, opens them again and prints what came back.</summary>
+    Private Sub SettingsScenario()
+        Dim frm As NetGraph.FormMain = OpenFormMain(DialogResult.No)
+        CType(Field(frm, "radioCrossBorderFalse"), RadioButton).Checked = True
+        CType(Field(frm, "numericDataAutoInterval"), NumericUpDown).Value = 2500
+        CType(Field(frm, "radioPreview2"), RadioButton).Checked = True
+        Click(frm, "buttonPreview_Click")
+        Dim preview As Form = Application.OpenForms(Application.OpenForms.Count - 1)
+        preview.Bounds = New Rectangle(40, 30, 500, 400)
+        preview.Close()
+        frm.Close()
+
+        frm = OpenFormMain(DialogResult.No)
+        Console.WriteLine("crossBorder " & CType(Field(frm, "awGraph1"), Telsano.Graph.AwGraph).CrossBorder)
+        Console.WriteLine("interval " & CType(Field(frm, "numericDataAutoInterval"), NumericUpDown).Value)
+        Console.WriteLine("preview2 " & CType(Field(frm, "radioPreview2"), RadioButton).Checked)
+        Click(frm, "buttonPreview_Click")
+        preview = Application.OpenForms(Application.OpenForms.Count - 1)
+        Console.WriteLine("bounds " & preview.Bounds.ToString())
+    End Sub
+
+    ''' <summary>
+    ''' Fills 25 items, opens preview style 1 and prints from its print dialog: first with a From
+    ''' page above the To page, then pages 2 to 3 of the printer named printer.
+    ''' </summary>
+    Private Sub PrintScenario(ByVal printer As String)
+        Dim frm As NetGraph.FormMain = OpenFormMain(DialogResult.No)
+        Dim g As Telsano.Graph.AwGraph = CType(Field(frm, "awGraph1"), Telsano.Graph.AwGraph)
+        g.PageBreakInterval = 10
+        For i As Integer = 0 To 24
+            g.SetValue(i, 0, i * 3.0F, False)
+        Next
+        Click(frm, "buttonPreview_Click")
+        Dim preview As Telsano.PrintPreview.AwPrintPreview = CType(Field(Application.OpenForms(Application.OpenForms.Count - 1), "awPrintPreview1"), Telsano.PrintPreview.AwPrintPreview)
+        preview.DocumentName = "netgraph-test"
+        Dim attempt As Integer = 0
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               Dim forms As Form() = Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible).ToArray()
+                               Dim box As Form = forms.FirstOrDefault(Function(x) x.GetType().Name = "MessageBoxForm")
+                               Dim dlg As Form = forms.FirstOrDefault(Function(x) TypeOf x Is Telsano.PrintPreview.AwDlgPrint)
+                               If box IsNot Nothing Then
+                                   Console.WriteLine("message " & CStr(Field(box, "msgbox_text")).Trim())
+                                   box.DialogResult = DialogResult.OK
+                               ElseIf dlg IsNot Nothing Then
+                                   attempt += 1
+                                   If attempt = 1 Then
+                                       CType(Field(dlg, "comboPrinterName"), ComboBox).SelectedItem = printer
+                                       For Each label As String In {"labelInfo1", "labelInfo2", "labelInfo3", "labelInfo4"}
+                                           Console.WriteLine(label & " " & CType(Field(dlg, label), Label).Text)
+                                       Next
+                                       CType(Field(dlg, "radioSomePages"), RadioButton).Checked = True
+                                       CType(Field(dlg, "textFromPage"), TextBox).Text = "3"
+                                       CType(Field(dlg, "textToPage"), TextBox).Text = "2"
+                                   Else
+                                       CType(Field(dlg, "textFromPage"), TextBox).Text = "2"
+                                       CType(Field(dlg, "textToPage"), TextBox).Text = "3"
+                                   End If
+                                   ' Outside this handler, so that the timer answers the message box it may raise.
+                                   dlg.BeginInvoke(New Action(Sub() dlg.DialogResult = DialogResult.OK))
+                               End If
+                           End Sub
+        t.Start()
+        preview.Print()
     End Sub
 End Module
 End Namespace

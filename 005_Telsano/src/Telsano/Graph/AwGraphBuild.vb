@@ -137,6 +137,33 @@ Public Class AwGraphBuild
         _usePrintSettings = False
         _printSettings = New AwPrintSettings
         _printSettings_sync = New AwPrintSettings
+        ' Both print settings start as the display settings scaled by the PRINT_RATE constants
+        ' (millimetres on paper), with the display's fonts and colours.
+        For Each ps As AwPrintSettings In New AwPrintSettings() {_printSettings, _printSettings_sync}
+            ps.PlotAreaMarginLeft = _plotAreaMarginLeft * PRINT_RATE_PLOT_AREA_MARGIN
+            ps.PlotAreaMarginRight = _plotAreaMarginRight * PRINT_RATE_PLOT_AREA_MARGIN
+            ps.PlotAreaMarginTop = _plotAreaMarginTop * PRINT_RATE_PLOT_AREA_MARGIN
+            ps.PlotAreaMarginBottom = _plotAreaMarginBottom * PRINT_RATE_PLOT_AREA_MARGIN
+            ps.ValueLabelGap = _valueLabelGap * PRINT_RATE_LABEL_GAP
+            ps.ItemLabelGap = _itemLabelGap * PRINT_RATE_LABEL_GAP
+            ps.PlotAreaBorderLineWidth = _plotAreaBorderLineWidth * PRINT_RATE_LINE_WIDTH
+            ps.ValueBaseLineWidth = _valueBaseLineWidth * PRINT_RATE_LINE_WIDTH
+            ps.ValueScaleLineWidth = _valueScaleLineWidth * PRINT_RATE_LINE_WIDTH
+            ps.ItemScaleLineWidth = _itemScaleLineWidth * PRINT_RATE_LINE_WIDTH
+            ps.SeriesLineWidth = _seriesLineWidth * PRINT_RATE_LINE_WIDTH
+            ps.MarkerSize = New SizeF(_markerSize.Width * PRINT_RATE_LINE_WIDTH, _markerSize.Height * PRINT_RATE_LINE_WIDTH)
+            ps.ValueLabelFont = _valueLabelFont
+            ps.ItemLabelFont = _itemLabelFont
+            ps.GraphAreaBackColor = _graphAreaBackColor
+            ps.PlotAreaBackColor = _plotAreaBackColor
+            ps.PlotAreaBorderLineColor = _plotAreaBorderLineColor
+            ps.ValueBaseLineColor = _valueBaseLineColor
+            ps.ValueScaleLineColor = _valueScaleLineColor
+            ps.ItemScaleLineColor = _itemScaleLineColor
+            ps.ValueLabelColor = _valueLabelColor
+            ps.ItemLabelColor = _itemLabelColor
+            ps.SeriesDefaultColor = _seriesDefaultColor
+        Next
         _dataArrayLen = DATA_ARRAY_LEN_DEFAULT
         _itemIndexPixelTolerance = 2
         _graphPrintLocation = New PointF(0.0F, 0.0F)
