@@ -52,12 +52,38 @@ namespace Tests
 
 		public static object Field(object o, string name)
 		{
-			return o.GetType().GetField(name, BindingFlags.NonPublic | BindingFlags.Instance).GetValue(o);
+			return o.GetType().GetField(name, BindingFlags.NonPublic | BindingFlags.Public | BindingFlags.Instance).GetValue(o);
+		}
+
+		public static T Field<T>(object o, string name)
+		{
+			return (T)Field(o, name);
 		}
 
 		public static object Call(object o, string name, params object[] args)
 		{
 			return o.GetType().GetMethod(name, BindingFlags.NonPublic | BindingFlags.Instance).Invoke(o, args);
+		}
+
+		/// <summary>Runs action, answers each message box it opens with answer, and returns their texts.</summary>
+		public static string Answering(DialogResult answer, Action action)
+		{
+			string texts = "";
+			var timer = new Timer { Interval = 50 };
+			timer.Tick += delegate
+			{
+				foreach (Form f in Application.OpenForms)
+					if (f.GetType().Name == "MessageBoxForm" && f.Visible)
+					{
+						texts += ((string)Field(f, "msgbox_text")).Trim() + "|";
+						f.DialogResult = answer;
+						break;
+					}
+			};
+			timer.Start();
+			action();
+			timer.Stop();
+			return texts;
 		}
 
 		[STAThread]
