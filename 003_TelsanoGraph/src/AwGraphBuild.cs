@@ -92,6 +92,113 @@ namespace Telsano.Graph
 		private float _itemLabelFontHeight;
 		private AwPrintSettings _printSettings_sync;
 
+		//==============================================
+		// コンストラクタ
+		//----------------------------------------------
+		// Takes the panel to draw on, sets the defaults (the DefaultValue of each AwGraph
+		// property), wires the panel's events and draws the first, empty page.
+		//==============================================
+		public AwGraphBuild(PictureBox displayPanel)
+		{
+			this._displayPanel = displayPanel;
+
+			this._crossBorder = true;
+			this._maxValue = 100f;
+			this._minValue = -100f;
+			this._baseValue = 0f;
+			this._pageBreakInterval = 100;
+			this._valueScaleLineInterval = 20f;
+			this._valueLabelInterval = 20f;
+			this._itemScaleLineInterval = 10;
+			this._itemLabelInterval = 10;
+			this._plotAreaMarginLeft = 50;
+			this._plotAreaMarginRight = 50;
+			this._plotAreaMarginTop = 50;
+			this._plotAreaMarginBottom = 50;
+			this._valueLabelGap = 10;
+			this._itemLabelGap = 10;
+			this._plotAreaBorderLineWidth = 2;
+			this._valueBaseLineWidth = 1;
+			this._valueScaleLineWidth = 1;
+			this._itemScaleLineWidth = 1;
+			this._seriesLineWidth = 1;
+			this._markerSize = new Size(3, 3);
+			this._valueLabelFont = Control.DefaultFont;
+			this._itemLabelFont = Control.DefaultFont;
+			this._graphAreaBackColor = Color.White;
+			this._plotAreaBackColor = Color.White;
+			this._plotAreaBorderLineColor = Color.Gray;
+			this._valueBaseLineColor = Color.Gray;
+			this._valueScaleLineColor = Color.LightGray;
+			this._itemScaleLineColor = Color.LightGray;
+			this._valueLabelColor = Color.Black;
+			this._itemLabelColor = Color.Black;
+			this._seriesDefaultColor = Color.Black;
+			this._seriesCount = 1;
+			this._paperSize = new SizeF(297f, 210f);
+			this._graphPrintSize = new SizeF(100f, 50f);
+
+			// Both print settings start as the display settings scaled by the PRINT_RATE
+			// constants (millimetres on paper), with the display's fonts and colours.
+			this._printSettings = new AwPrintSettings();
+			this._printSettings_sync = new AwPrintSettings();
+			foreach (AwPrintSettings ps in new AwPrintSettings[] { this._printSettings, this._printSettings_sync })
+			{
+				ps.PlotAreaMarginLeft = this._plotAreaMarginLeft * PRINT_RATE_PLOT_AREA_MARGIN;
+				ps.PlotAreaMarginRight = this._plotAreaMarginRight * PRINT_RATE_PLOT_AREA_MARGIN;
+				ps.PlotAreaMarginTop = this._plotAreaMarginTop * PRINT_RATE_PLOT_AREA_MARGIN;
+				ps.PlotAreaMarginBottom = this._plotAreaMarginBottom * PRINT_RATE_PLOT_AREA_MARGIN;
+				ps.ValueLabelGap = this._valueLabelGap * PRINT_RATE_LABEL_GAP;
+				ps.ItemLabelGap = this._itemLabelGap * PRINT_RATE_LABEL_GAP;
+				ps.PlotAreaBorderLineWidth = this._plotAreaBorderLineWidth * PRINT_RATE_LINE_WIDTH;
+				ps.ValueBaseLineWidth = this._valueBaseLineWidth * PRINT_RATE_LINE_WIDTH;
+				ps.ValueScaleLineWidth = this._valueScaleLineWidth * PRINT_RATE_LINE_WIDTH;
+				ps.ItemScaleLineWidth = this._itemScaleLineWidth * PRINT_RATE_LINE_WIDTH;
+				ps.SeriesLineWidth = this._seriesLineWidth * PRINT_RATE_LINE_WIDTH;
+				ps.MarkerSize = new SizeF(this._markerSize.Width * PRINT_RATE_LINE_WIDTH, this._markerSize.Height * PRINT_RATE_LINE_WIDTH);
+				ps.ValueLabelFont = this._valueLabelFont;
+				ps.ItemLabelFont = this._itemLabelFont;
+				ps.GraphAreaBackColor = this._graphAreaBackColor;
+				ps.PlotAreaBackColor = this._plotAreaBackColor;
+				ps.PlotAreaBorderLineColor = this._plotAreaBorderLineColor;
+				ps.ValueBaseLineColor = this._valueBaseLineColor;
+				ps.ValueScaleLineColor = this._valueScaleLineColor;
+				ps.ItemScaleLineColor = this._itemScaleLineColor;
+				ps.ValueLabelColor = this._valueLabelColor;
+				ps.ItemLabelColor = this._itemLabelColor;
+				ps.SeriesDefaultColor = this._seriesDefaultColor;
+			}
+
+			// The popup label is a child of the panel, so its position is in panel coordinates.
+			this._popupInfoLabel = new Label();
+			this._popupInfoLabel.BorderStyle = BorderStyle.FixedSingle;
+			this._popupInfoLabel.BackColor = Color.LightYellow;
+			this._popupInfoLabel.TextAlign = ContentAlignment.MiddleCenter;
+			this._popupInfoLabel.Visible = false;
+			this._displayPanel.Controls.Add(this._popupInfoLabel);
+
+			this._displayPanel.SizeChanged += new EventHandler(this.displayPanel_SizeChanged);
+			this._displayPanel.BackColorChanged += new EventHandler(this.displayPanel_BackColorChanged);
+			this._displayPanel.MouseMove += new MouseEventHandler(this.displayPanel_MouseMove);
+			this._displayPanel.MouseDown += new MouseEventHandler(this.displayPanel_MouseDown);
+
+			foreach (StringFormat format in new StringFormat[] { this._formatLeft, this._formatCenter, this._formatRight, this._formatMiddleLeft, this._formatMiddleCenter, this._formatMiddleRight })
+			{
+				format.FormatFlags = StringFormatFlags.NoClip;
+			}
+			this._formatLeft.Alignment = this._formatMiddleLeft.Alignment = StringAlignment.Near;
+			this._formatCenter.Alignment = this._formatMiddleCenter.Alignment = StringAlignment.Center;
+			this._formatRight.Alignment = this._formatMiddleRight.Alignment = StringAlignment.Far;
+			this._formatMiddleLeft.LineAlignment = StringAlignment.Center;
+			this._formatMiddleCenter.LineAlignment = StringAlignment.Center;
+			this._formatMiddleRight.LineAlignment = StringAlignment.Center;
+
+			// Data must exist before drawing, and the bitmap before drawGraphDisplayPanel uses it.
+			this.dataInitialize();
+			this.displayPanelInitialize();
+			this.drawGraphDisplayPanel();
+		}
+
 
 		//==============================================
 		// ゾーン 番号07-B：アクセスメソッド
