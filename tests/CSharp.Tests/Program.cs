@@ -92,6 +92,32 @@ namespace Tests
 			switch (args[0])
 			{
 				case "start": StartScenario(); break;
+				case "run": RunScenario(); break;
+			}
+		}
+
+		/// <summary>Chooses the Visual Basic .NET edition in the launcher, starts it and prints whether its process appeared.</summary>
+		static void RunScenario()
+		{
+			var form = new Start.FormMain();
+			form.Show();
+			Application.DoEvents();
+			((RadioButton)Field(form, "radioLanguage4")).Checked = true;
+			Call(form, "buttonRun_Click", form, EventArgs.Empty);
+			string edition = Path.Combine(Application.StartupPath, "NetGraph_PE_Vbn_En.exe");
+			for (int wait = 0; wait < 100; wait++)
+			{
+				foreach (string dir in Directory.GetDirectories("/proc"))
+				{
+					string cmdline = File.Exists(dir + "/cmdline") ? File.ReadAllText(dir + "/cmdline") : "";
+					if (cmdline.Contains(edition))
+					{
+						Console.WriteLine("started " + cmdline.Replace('\0', ' '));
+						Process.GetProcessById(int.Parse(Path.GetFileName(dir))).Kill();
+						return;
+					}
+				}
+				System.Threading.Thread.Sleep(100);
 			}
 		}
 
@@ -107,6 +133,8 @@ namespace Tests
 				Console.WriteLine(name + (radio.Enabled ? " enabled" : " disabled") + (radio.Checked ? " checked" : ""));
 			}
 			Console.WriteLine("run " + ((Button)Field(form, "buttonRun")).Enabled);
+			Console.WriteLine("readme " + ((Button)Field(form, "buttonReadme")).Enabled + " " + Field(form, "_pathReadme"));
+			Console.WriteLine("guide " + ((Button)Field(form, "buttonStartGuide")).Visible + " " + Field(form, "_pathStartGuide"));
 			Console.WriteLine("info " + ((TextBox)Field(form, "textInfo")).Text.Replace("\r\n", "|"));
 			form.Close();
 		}

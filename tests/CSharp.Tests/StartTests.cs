@@ -20,6 +20,27 @@ namespace Tests
 			Assert.Contains("radioLanguage5 disabled", shown);
 			Assert.Contains("run True", shown);
 			Assert.Contains("info |  * Classification||     Sample||  * Requirements||     Microsoft .NET Framework 2.0 or later|", shown);
+			Assert.Contains("readme False", shown);
+			Assert.Contains("guide False", shown);
+		}
+
+		[Fact]
+		public void HelpFilesBesideItAreOffered()
+		{
+			string dir = Program.Folder("Start.exe", "Readme_En.txt", "StartGuide.txt");
+			string shown = Program.Run(dir, "start");
+
+			Assert.Contains("readme True " + dir + "\\Readme_En.txt", shown);
+			Assert.Contains("guide True " + dir + "\\StartGuide.txt", shown);
+		}
+
+		[Fact]
+		public void StartSoftwareStartsTheChosenEdition()
+		{
+			string dir = Program.Folder("Start.exe", "NetGraph_PE_Vbn_En.exe", "NetGraph_PE_Vbn_En");
+			string shown = Program.Run(dir, "run");
+
+			Assert.Contains("started mono " + dir + "/NetGraph_PE_Vbn_En.exe", shown);
 		}
 
 		[Fact]

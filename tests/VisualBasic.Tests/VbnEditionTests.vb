@@ -159,6 +159,14 @@ Public Class VbnEditionTests
     End Sub
 
     <Fact>
+    Public Sub HelpReadmeWithoutTheFileSaysSo()
+        Dim frm As FormMain = OpenFormMain(DialogResult.No)
+        Assert.False(IO.File.Exists(Path.Combine(Application.StartupPath, "Readme_En.txt")))
+        Assert.Equal("Readme file is not found.|", Answering(DialogResult.OK, Sub() Click(frm, "menuHelpReadme_Click")))
+        frm.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub AboutShowsTheProgramsAttributes()
         Dim about As New FormDlgAbout
         about.Show()
