@@ -38,7 +38,7 @@ Public Class StubTests
     ''' <summary>Needs the CUPS queue PDF of printer-driver-cups-pdf (set up by .ci/run).</summary>
     <Fact>
     Public Sub PrintDialogShowsTheQueueRefusesABadRangeAndPrintsTheChosenPages()
-        Dim pdfs As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
+        Dim pdfs As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
         Dim before As String() = If(Directory.Exists(pdfs), Directory.GetFiles(pdfs, "*.pdf"), New String() {})
         Dim shown As String = Run(Folder("NetGraph_PE_Vbn_En.exe"), "print PDF")
         Assert.Contains("labelInfo1 Ready", shown)
