@@ -10,13 +10,13 @@ namespace NetGraph
 {
 	/// <summary>
 	/// Preview, style 1: one chart a landscape page, on the print preview control of the Visual
-	/// Basic .NET edition.
+	/// Basic .NET edition. Style 2 (FormPreview02) differs only in its pages.
 	/// </summary>
 	public class FormPreview01 : System.Windows.Forms.Form
 	{
 		#region || Controls ||
 
-		private Telsano.PrintPreview.AwPrintPreview awPrintPreview1;
+		protected Telsano.PrintPreview.AwPrintPreview awPrintPreview1;
 		private System.Windows.Forms.ToolBarButton toolBarButton1;
 		private System.Windows.Forms.ImageList imageList1;
 		private System.Windows.Forms.Panel panelToolBar;
@@ -24,7 +24,7 @@ namespace NetGraph
 		private System.ComponentModel.IContainer components;
 		#endregion
 
-		private AwGraphBuild _graphBuild;
+		protected AwGraphBuild _graphBuild;
 
 		#region || Constructor/Destructor ||
 
@@ -104,10 +104,7 @@ namespace NetGraph
 			this.awPrintPreview1.Size = new System.Drawing.Size(793, 574);
 			this.awPrintPreview1.TabIndex = 0;
 			// 005's event types share their full names with 002's own, so the handler is a lambda.
-			// PageNumber starts at 1 while PrintGraph takes a zero-based chart index. Margins: 20 +
-			// 257 + 20 = 297 across, 20 + 170 + 20 = 210 down.
-			this.awPrintPreview1.CurrentPageChanged += (sender, e) =>
-				_graphBuild.PrintGraph(e.Graphics, e.PageNumber - 1, new PointF(20, 20), new SizeF(257, 170));
+			this.awPrintPreview1.CurrentPageChanged += (sender, e) => DrawPage(e.Graphics, e.PageNumber);
 			//
 			// FormPreview01
 			//
@@ -127,24 +124,46 @@ namespace NetGraph
 		}
 		#endregion
 
+		#region || Pages of this style ||
+
+		protected virtual string Title
+		{
+			get { return "Sample Data  ( Preview Style - e.g. 1 )"; }
+		}
+
+		protected virtual int PreviewPageCount
+		{
+			get { return _graphBuild.PageCount; }
+		}
+
+		/// <summary>
+		/// PageNumber starts at 1 while PrintGraph takes a zero-based chart index. Margins: 20 +
+		/// 257 + 20 = 297 across, 20 + 170 + 20 = 210 down.
+		/// </summary>
+		protected virtual void DrawPage(Graphics g, int pageNumber)
+		{
+			_graphBuild.PrintGraph(g, pageNumber - 1, new PointF(20, 20), new SizeF(257, 170));
+		}
+		#endregion
+
 		#region || Event handlers ||
 
 		private void FormPreview01_Load(object sender, System.EventArgs e)
 		{
-			this.Text = "Sample Data  ( Preview Style - e.g. 1 )";
+			this.Text = Title;
 
 			AwFormSetting frmsetting = new AwFormSetting();
 			frmsetting.RestoreLocation(this);
 			frmsetting.RestoreSize(this);
 
-			// Any orientation other than Vertical swaps width and height, so the builder gets the
-			// landscape page.
+			// Any orientation other than Vertical swaps width and height, so the builder gets a
+			// landscape page as such.
 			if (awPrintPreview1.PaperOrientation == System.Windows.Forms.Orientation.Vertical)
 				_graphBuild.PaperSize = new SizeF(awPrintPreview1.PaperSize.Width, awPrintPreview1.PaperSize.Height);
 			else
 				_graphBuild.PaperSize = new SizeF(awPrintPreview1.PaperSize.Height, awPrintPreview1.PaperSize.Width);
 
-			awPrintPreview1.PageCount = _graphBuild.PageCount;
+			awPrintPreview1.PageCount = PreviewPageCount;
 			awPrintPreview1.Refresh();
 		}
 
@@ -164,7 +183,7 @@ namespace NetGraph
 		{
 			if (toolBar1.Buttons.IndexOf(e.Button) == 0)	// Redo
 			{
-				awPrintPreview1.PageCount = _graphBuild.PageCount;
+				awPrintPreview1.PageCount = PreviewPageCount;
 				awPrintPreview1.Refresh();
 			}
 		}

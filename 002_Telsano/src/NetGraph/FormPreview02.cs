@@ -1,175 +1,43 @@
 using System;
-using System.ComponentModel;
 using System.Drawing;
 using System.Windows.Forms;
 
 using Telsano.Graph;
-using Telsano.Utility;
 
 namespace NetGraph
 {
 	/// <summary>
-	/// Preview, style 2: two charts a portrait page, on the print preview control of the Visual
-	/// Basic .NET edition.
+	/// Preview, style 2: two charts a portrait page; otherwise the window of style 1.
 	/// </summary>
-	public class FormPreview02 : System.Windows.Forms.Form
+	public class FormPreview02 : FormPreview01
 	{
-		#region || Controls ||
-
-		private Telsano.PrintPreview.AwPrintPreview awPrintPreview1;
-		private System.Windows.Forms.ToolBarButton toolBarButton1;
-		private System.Windows.Forms.ImageList imageList1;
-		private System.Windows.Forms.Panel panelToolBar;
-		private System.Windows.Forms.ToolBar toolBar1;
-		private System.ComponentModel.IContainer components;
-		#endregion
-
-		private AwGraphBuild _graphBuild;
-
-		#region || Constructor/Destructor ||
-
 		/// <summary>graphBuild is used in Load, so it must not be null.</summary>
-		public FormPreview02(AwGraphBuild graphBuild)
+		public FormPreview02(AwGraphBuild graphBuild) : base(graphBuild)
 		{
-			InitializeComponent();
-			_graphBuild = graphBuild;
-		}
-
-		protected override void Dispose(bool disposing)
-		{
-			if (disposing && components != null)
-			{
-				components.Dispose();
-			}
-			base.Dispose(disposing);
-		}
-		#endregion
-
-		#region || Windows Form Designer generated code ||
-
-		private void InitializeComponent()
-		{
-			this.components = new System.ComponentModel.Container();
-			System.Resources.ResourceManager resources = new System.Resources.ResourceManager(typeof(FormPreview02));
-			this.imageList1 = new System.Windows.Forms.ImageList(this.components);
-			this.panelToolBar = new System.Windows.Forms.Panel();
-			this.toolBar1 = new System.Windows.Forms.ToolBar();
-			this.toolBarButton1 = new System.Windows.Forms.ToolBarButton();
-			this.awPrintPreview1 = new Telsano.PrintPreview.AwPrintPreview();
-			this.panelToolBar.SuspendLayout();
-			this.SuspendLayout();
-			//
-			// imageList1
-			//
-			this.imageList1.ColorDepth = System.Windows.Forms.ColorDepth.Depth32Bit;
-			this.imageList1.ImageSize = new System.Drawing.Size(16, 16);
-			this.imageList1.ImageStream = ((System.Windows.Forms.ImageListStreamer)(resources.GetObject("imageList1.ImageStream")));
-			this.imageList1.TransparentColor = System.Drawing.Color.Transparent;
-			//
-			// panelToolBar
-			//
-			this.panelToolBar.Controls.AddRange(new System.Windows.Forms.Control[] { this.toolBar1 });
-			this.panelToolBar.Location = new System.Drawing.Point(339, 0);
-			this.panelToolBar.Name = "panelToolBar";
-			this.panelToolBar.Size = new System.Drawing.Size(200, 23);
-			this.panelToolBar.TabIndex = 1;
-			//
-			// toolBar1
-			//
-			this.toolBar1.Appearance = System.Windows.Forms.ToolBarAppearance.Flat;
-			this.toolBar1.Buttons.AddRange(new System.Windows.Forms.ToolBarButton[] { this.toolBarButton1 });
-			this.toolBar1.Divider = false;
-			this.toolBar1.DropDownArrows = true;
-			this.toolBar1.ImageList = this.imageList1;
-			this.toolBar1.Name = "toolBar1";
-			this.toolBar1.ShowToolTips = true;
-			this.toolBar1.Size = new System.Drawing.Size(200, 23);
-			this.toolBar1.TabIndex = 0;
-			this.toolBar1.ButtonClick += new System.Windows.Forms.ToolBarButtonClickEventHandler(this.toolBar1_ButtonClick);
-			//
-			// toolBarButton1
-			//
-			this.toolBarButton1.ImageIndex = 0;
-			this.toolBarButton1.ToolTipText = "Update";
-			//
-			// awPrintPreview1
-			//
-			this.awPrintPreview1.Anchor = System.Windows.Forms.AnchorStyles.Top | System.Windows.Forms.AnchorStyles.Bottom
-				| System.Windows.Forms.AnchorStyles.Left | System.Windows.Forms.AnchorStyles.Right;
-			this.awPrintPreview1.DocumentName = "Sample data";
-			this.awPrintPreview1.HandCursorEnabled = true;
-			this.awPrintPreview1.Name = "awPrintPreview1";
-			this.awPrintPreview1.PreviewScale = 1.0F;
-			this.awPrintPreview1.Size = new System.Drawing.Size(793, 574);
-			this.awPrintPreview1.TabIndex = 0;
-			// 005's event types share their full names with 002's own, so the handler is a lambda.
-			// Page n holds charts 2n-2 and 2n-1, stacked: 15 + 128.5, a 10 gap, 128.5 + 15 down.
-			this.awPrintPreview1.CurrentPageChanged += (sender, e) =>
-			{
-				int pageindex = e.PageNumber * 2 - 1;
-				_graphBuild.PrintGraph(e.Graphics, pageindex - 1, new PointF(15, 15), new SizeF(180, 128.5F));
-				_graphBuild.PrintGraph(e.Graphics, pageindex, new PointF(15, 153.5F), new SizeF(180, 128.5F));
-			};
-			//
-			// FormPreview02
-			//
-			this.AutoScaleBaseSize = new System.Drawing.Size(5, 12);
-			this.ClientSize = new System.Drawing.Size(792, 573);
-			this.Controls.AddRange(new System.Windows.Forms.Control[] { this.panelToolBar, this.awPrintPreview1 });
-			this.Icon = ((System.Drawing.Icon)(resources.GetObject("$this.Icon")));
+			this.awPrintPreview1.PaperOrientation = System.Windows.Forms.Orientation.Vertical;
+			// The window's place and size are kept under this name.
 			this.Name = "FormPreview02";
-			this.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen;
-			this.Text = "Preview";
-			this.Load += new System.EventHandler(this.FormPreview02_Load);
-			this.Closing += new System.ComponentModel.CancelEventHandler(this.FormPreview02_Closing);
-			this.Resize += new System.EventHandler(this.FormPreview02_Refresh);
-			this.Activated += new System.EventHandler(this.FormPreview02_Refresh);
-			this.panelToolBar.ResumeLayout(false);
-			this.ResumeLayout(false);
 		}
-		#endregion
 
-		#region || Event handlers ||
-
-		private void FormPreview02_Load(object sender, System.EventArgs e)
+		protected override string Title
 		{
-			this.Text = "Sample Data  ( Preview Style - e.g. 2 )";
-
-			AwFormSetting frmsetting = new AwFormSetting();
-			frmsetting.RestoreLocation(this);
-			frmsetting.RestoreSize(this);
-
-			// Any orientation other than Vertical swaps width and height before the builder sees them.
-			if (awPrintPreview1.PaperOrientation == System.Windows.Forms.Orientation.Vertical)
-				_graphBuild.PaperSize = new SizeF(awPrintPreview1.PaperSize.Width, awPrintPreview1.PaperSize.Height);
-			else
-				_graphBuild.PaperSize = new SizeF(awPrintPreview1.PaperSize.Height, awPrintPreview1.PaperSize.Width);
-
-			// Two charts a page, rounded up: 5 charts give 3 pages.
-			awPrintPreview1.PageCount = (int)Math.Ceiling(_graphBuild.PageCount / 2.0);
-			awPrintPreview1.Refresh();
+			get { return "Sample Data  ( Preview Style - e.g. 2 )"; }
 		}
 
-		private void FormPreview02_Closing(object sender, CancelEventArgs e)
+		/// <summary>Two charts a page, rounded up: 5 charts give 3 pages.</summary>
+		protected override int PreviewPageCount
 		{
-			AwFormSetting frmsetting = new AwFormSetting();
-			frmsetting.SaveLocation(this);
-			frmsetting.SaveSize(this);
+			get { return (int)Math.Ceiling(_graphBuild.PageCount / 2.0); }
 		}
 
-		private void FormPreview02_Refresh(object sender, System.EventArgs e)
+		/// <summary>
+		/// Page n holds charts 2n-2 and 2n-1, stacked: 15 + 128.5, a 10 gap, 128.5 + 15 down.
+		/// </summary>
+		protected override void DrawPage(Graphics g, int pageNumber)
 		{
-			awPrintPreview1.Refresh();
+			int pageindex = pageNumber * 2 - 1;
+			_graphBuild.PrintGraph(g, pageindex - 1, new PointF(15, 15), new SizeF(180, 128.5F));
+			_graphBuild.PrintGraph(g, pageindex, new PointF(15, 153.5F), new SizeF(180, 128.5F));
 		}
-
-		private void toolBar1_ButtonClick(object sender, ToolBarButtonClickEventArgs e)
-		{
-			if (toolBar1.Buttons.IndexOf(e.Button) == 0)	// Redo
-			{
-				awPrintPreview1.PageCount = (int)Math.Ceiling(_graphBuild.PageCount / 2.0);
-				awPrintPreview1.Refresh();
-			}
-		}
-		#endregion
 	}
 }
