@@ -97,7 +97,7 @@ int WritePrivateProfileStringA(const char *section, const char *key, const char 
                                const char *file)
 {
 	char **lines, *path = unix_path(file);
-	int n = read_lines(path, &lines), i, in = 0, section_end = -1, written = 0;
+	int n = read_lines(path, &lines), i, in = 0, has_section = 0, written = 0;
 	FILE *f = fopen(path, "w");
 	if (!f) {
 		for (i = 0; i < n; i++) free(lines[i]);
@@ -123,10 +123,10 @@ int WritePrivateProfileStringA(const char *section, const char *key, const char 
 				continue;
 			}
 		}
-		if (header && in) section_end = i;
+		if (header && in) has_section = 1;
 		fprintf(f, "%s\n", lines[i]);
 	}
-	if (section_end < 0 && !written && value)
+	if (!has_section && !written && value)
 		fprintf(f, "[%s]\n%s=%s\n", section, key, value);
 	fclose(f);
 	for (i = 0; i < n; i++) free(lines[i]);
