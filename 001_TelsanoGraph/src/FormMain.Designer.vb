@@ -268,7 +268,6 @@ Partial Class FormMain
 		Me.numericSetIndex.Name = "numericSetIndex"
 		Me.numericSetIndex.Size = New System.Drawing.Size(55, 19)
 		Me.numericSetIndex.TabIndex = 12
-		Me.numericSetIndex.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
 		'
 		'label4
 		'
@@ -438,7 +437,6 @@ Partial Class FormMain
 		Me.numericDataAutoInterval.Name = "numericDataAutoInterval"
 		Me.numericDataAutoInterval.Size = New System.Drawing.Size(56, 19)
 		Me.numericDataAutoInterval.TabIndex = 1
-		Me.numericDataAutoInterval.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
 		Me.numericDataAutoInterval.Value = New Decimal(New Integer() {1000, 0, 0, 0})
 		'
 		'label2

@@ -107,6 +107,7 @@ namespace Tests
 				Program.Field<RadioButton>(frm, style.Item1).Checked = true;
 				Click(frm, "buttonPreview_Click");
 				var preview = Application.OpenForms[Application.OpenForms.Count - 1];
+				Assert.Equal(new Size(792, 573), preview.ClientSize);
 				dynamic control = Program.Field(preview, "awPrintPreview1");
 				Assert.Equal(style.Item2, (int)control.PageCount);
 				control.MoveLastPage();
@@ -134,6 +135,7 @@ namespace Tests
 			Assert.Equal("Visual C# 2005", Program.Field<Label>(about, "labelLanguage").Text);
 			Assert.Equal("Professional Edition", Program.Field<Label>(about, "labelEdition").Text);
 			Assert.StartsWith("1.4 ( 1.4.0", Program.Field<Label>(about, "labelVersion").Text);
+			Assert.Equal(414, about.ClientSize.Width);
 			about.Dispose();
 		}
 	}

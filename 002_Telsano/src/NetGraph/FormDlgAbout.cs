@@ -82,6 +82,7 @@ namespace NetGraph
 			this.Controls.AddRange(new Control[] { this.linkWebsite, this.pictureAppIcon, this.buttonOk });
 
 			this.AcceptButton = this.buttonOk;
+			this.AutoScale = false;
 			this.AutoScaleBaseSize = new Size(5, 12);
 			this.ClientSize = new Size(414, 298);
 			this.ControlBox = false;

@@ -1341,7 +1341,6 @@ namespace NetGraph
             this.numericSetIndex.Name = "numericSetIndex";
             this.numericSetIndex.Size = new System.Drawing.Size(55, 19);
             this.numericSetIndex.TabIndex = 12;
-            this.numericSetIndex.TextAlign = System.Windows.Forms.HorizontalAlignment.Right;
             // 
             // label4
             // 
@@ -1567,7 +1566,6 @@ namespace NetGraph
             this.numericDataAutoInterval.Name = "numericDataAutoInterval";
             this.numericDataAutoInterval.Size = new System.Drawing.Size(56, 19);
             this.numericDataAutoInterval.TabIndex = 1;
-            this.numericDataAutoInterval.TextAlign = System.Windows.Forms.HorizontalAlignment.Right;
             this.numericDataAutoInterval.Value = new decimal(new int[] {
             1000,
             0,

@@ -108,6 +108,7 @@ namespace NetGraph
 			//
 			// FormPreview01
 			//
+			this.AutoScale = false;
 			this.AutoScaleBaseSize = new System.Drawing.Size(5, 12);
 			this.ClientSize = new System.Drawing.Size(792, 573);
 			this.Controls.AddRange(new System.Windows.Forms.Control[] { this.panelToolBar, this.awPrintPreview1 });

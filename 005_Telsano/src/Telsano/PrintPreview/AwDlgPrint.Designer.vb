@@ -340,6 +340,7 @@ Partial Class AwDlgPrint
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 12)
         Me.CancelButton = Me.buttonCancel
         Me.ClientSize = New System.Drawing.Size(504, 318)
+        Me.Text = "Print"
         Me.ControlBox = False
         Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.groupBox1, Me.buttonCancel, Me.groupBox2, Me.groupBox3, Me.buttonOk})
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
@@ -349,7 +350,6 @@ Partial Class AwDlgPrint
         Me.Name = "AwDlgPrint"
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
-        Me.Text = "Print"
         Me.groupBox1.ResumeLayout(False)
         Me.groupBox2.ResumeLayout(False)
         Me.groupBox3.ResumeLayout(False)
