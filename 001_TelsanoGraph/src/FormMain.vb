@@ -302,6 +302,9 @@ Public Partial Class FormMain
 	End Sub
 
 	Private Sub buttonSet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles buttonSet.Click
+		' A number typed over the old one counts even where Mono has not taken it into Value yet.
+		Dim typed As Decimal
+		If Decimal.TryParse(numericSetIndex.Text, typed) AndAlso numericSetIndex.Minimum <= typed AndAlso typed <= numericSetIndex.Maximum Then numericSetIndex.Value = typed
 		' A series whose box is unchecked, or whose text does not parse as Single, has its value
 		' cleared at this position rather than kept.
 		If textSeries1.Enabled = True Then

@@ -54,7 +54,7 @@ namespace Tests
 			var frm = Open(DialogResult.No);
 			var graph = Program.Field<AwGraph>(frm, "awGraph1");
 			Program.Field<RadioButton>(frm, "radioDataManual").Checked = true;
-			Program.Field<NumericUpDown>(frm, "numericSetIndex").Value = 2;
+			Program.Field<NumericUpDown>(frm, "numericSetIndex").Text = "2";
 			Program.Field<TextBox>(frm, "textSeries1").Text = "bad";
 			Program.Field<TextBox>(frm, "textSeries2").Text = "-4.5";
 			Program.Field<CheckBox>(frm, "checkSeries3").Checked = false;

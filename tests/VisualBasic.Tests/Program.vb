@@ -104,6 +104,7 @@ Public Module Program
         Select Case args(0)
             Case "settings" : SettingsScenario()
             Case "print" : PrintScenario(args(1))
+            Case "printfile" : PrintToFileScenario(args(1))
         End Select
     End Sub
 
@@ -171,6 +172,35 @@ Public Module Program
                            End Sub
         t.Start()
         preview.Print()
+    End Sub
+
+    ''' <summary>Prints preview style 1 to the file path from the print dialog, with 3 and then 2 typed as copies.</summary>
+    Private Sub PrintToFileScenario(ByVal path As String)
+        Dim frm As NetGraph.FormMain = OpenFormMain(DialogResult.No)
+        Click(frm, "buttonPreview_Click")
+        Dim preview As Telsano.PrintPreview.AwPrintPreview = CType(Field(Application.OpenForms(Application.OpenForms.Count - 1), "awPrintPreview1"), Telsano.PrintPreview.AwPrintPreview)
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               Dim forms As Form() = Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible).ToArray()
+                               Dim dlg As Form = forms.FirstOrDefault(Function(x) TypeOf x Is Telsano.PrintPreview.AwDlgPrint)
+                               ' Mono's save dialog, whose owner holds its file name box and Save button.
+                               Dim save As Form = forms.FirstOrDefault(Function(x) x.GetType().Name = "DialogForm")
+                               If save IsNot Nothing Then
+                                   t.Stop()
+                                   Dim owner As Object = Field(save, "owner")
+                                   CType(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(owner), ComboBox).Text = path
+                                   CType(GetType(FileDialog).GetField("openSaveButton", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(owner), Button).PerformClick()
+                               ElseIf dlg IsNot Nothing AndAlso dlg.DialogResult = DialogResult.None Then
+                                   CType(Field(dlg, "checkPrintToFile"), CheckBox).Checked = True
+                                   ' Typed over: 3, then 2.
+                                   CType(Field(dlg, "numericCopies"), NumericUpDown).Text = "3"
+                                   CType(Field(dlg, "numericCopies"), NumericUpDown).Text = "2"
+                                   dlg.BeginInvoke(New Action(Sub() dlg.DialogResult = DialogResult.OK))
+                               End If
+                           End Sub
+        t.Start()
+        preview.Print()
+        Console.WriteLine("printed")
     End Sub
 End Module
 End Namespace

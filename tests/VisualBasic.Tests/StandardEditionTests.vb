@@ -51,7 +51,7 @@ Public Class StandardEditionTests
         Assert.Equal("2  /  2", CType(Field(frm, "labelPageCount"), Label).Text)
 
         CType(Field(frm, "radioDataManual"), RadioButton).Checked = True
-        CType(Field(frm, "numericSetIndex"), NumericUpDown).Value = 13
+        CType(Field(frm, "numericSetIndex"), NumericUpDown).Text = "13"
         CType(Field(frm, "textSeries1"), TextBox).Text = "x"
         CType(Field(frm, "textSeries2"), TextBox).Text = "30"
         Click(frm, "buttonSet_Click")

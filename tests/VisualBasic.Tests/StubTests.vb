@@ -58,5 +58,12 @@ Public Class StubTests
         Dim pages As Integer = Text.RegularExpressions.Regex.Matches(File.ReadAllText(printed), "/Type\s*/Page[^s]").Count
         Assert.Equal(2, pages)
     End Sub
+
+    <Fact>
+    Public Sub PrintToFileWritesTheTypedNumberOfCopiesToTheChosenFile()
+        Dim target As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".prn")
+        Assert.Contains("printed", Run(Folder("NetGraph_PE_Vbn_En.exe"), "printfile " & target))
+        Assert.Equal(2, Text.RegularExpressions.Regex.Matches(File.ReadAllText(target), "%%Page:").Count)
+    End Sub
 End Class
 End Namespace

@@ -79,6 +79,21 @@ Public Class VbnEditionTests
     End Sub
 
     <Fact>
+    Public Sub InputPutsEachRowAtTheTypedItemPosition()
+        Dim frm As FormMain = OpenFormMain(DialogResult.No)
+        CType(Field(frm, "radioDataManual"), RadioButton).Checked = True
+        For row As Integer = 0 To 3
+            CType(Field(frm, "numericSetIndex"), NumericUpDown).Text = row.ToString()
+            CType(Field(frm, "textSeries1"), TextBox).Text = (row + 10).ToString()
+            Click(frm, "buttonSet_Click")
+        Next
+        For row As Integer = 0 To 3
+            Assert.Equal(row + 10.0F, Graph(frm).GetValue(row, 0))
+        Next
+        frm.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub DisplayOptionsChangeTheGraph()
         Dim frm As FormMain = OpenFormMain(DialogResult.No)
         Dim g As AwGraph = Graph(frm)

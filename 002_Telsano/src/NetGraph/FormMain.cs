@@ -603,6 +603,9 @@ namespace NetGraph
 
 		private void buttonSet_Click(object sender, System.EventArgs e)
 		{
+			// A number typed over the old one counts even where Mono has not taken it into Value yet.
+			decimal typed;
+			if (decimal.TryParse(numericSetIndex.Text, out typed) && numericSetIndex.Minimum <= typed && typed <= numericSetIndex.Maximum) numericSetIndex.Value = typed;
 			// A disabled box clears that cell. Text that does not parse also clears the cell
 			// instead of keeping the old value.
 			if (textSeries1.Enabled == true)

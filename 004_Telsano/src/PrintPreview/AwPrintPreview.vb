@@ -467,12 +467,8 @@ Namespace PrintPreview
 						Return
 					End If
 
-					' Sends output to the chosen file by writing the non-public outputPort field
-					' of PrinterSettings. This depends on that exact field name.
-					Dim fi As FieldInfo
-					Dim t As Type = GetType(PrinterSettings)
-                    fi = t.GetField("outputPort", BindingFlags.Instance Or BindingFlags.NonPublic)
-					fi.SetValue(printDocument.PrinterSettings, filePath)
+					' Sends output to the chosen file.
+					printDocument.PrinterSettings.PrintFileName = filePath
 				End If
 
 				Cursor.Current = Cursors.WaitCursor

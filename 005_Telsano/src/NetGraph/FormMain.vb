@@ -596,6 +596,9 @@ Namespace NetGraph
         End Sub
 
         Private Sub buttonSet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles buttonSet.Click
+            ' A number typed over the old one counts even where Mono has not taken it into Value yet.
+            Dim typed As Decimal
+            If Decimal.TryParse(numericSetIndex.Text, typed) AndAlso numericSetIndex.Minimum <= typed AndAlso typed <= numericSetIndex.Maximum Then numericSetIndex.Value = typed
             ' A disabled series or text that does not parse clears the point instead of leaving
             ' the old value.
             If textSeries1.Enabled = True Then

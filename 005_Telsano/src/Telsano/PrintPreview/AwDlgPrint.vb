@@ -261,6 +261,9 @@ Public Class AwDlgPrint
         Dim toPage As Integer = _pageCount
         Dim copies As Int16 = 1
         Dim hasError As Boolean = False
+        ' A number typed over the old one counts even where Mono has not taken it into Value yet.
+        Dim typed As Decimal
+        If Decimal.TryParse(numericCopies.Text, typed) AndAlso numericCopies.Minimum <= typed AndAlso typed <= numericCopies.Maximum Then numericCopies.Value = typed
 
         Try
             fromPage = Integer.Parse(textFromPage.Text)

@@ -329,14 +329,8 @@ Namespace Telsano.PrintPreview
                     Dim outputFileName As String = Telsano.IO.AwFileDialog.GetSaveFileName("Save", "", Me.printDocument.DocumentName, "Print data files (*.prn)|*.prn|All files (*.*)|*.*")
                     ' An empty name means the save dialog was cancelled, and nothing is printed.
                     If outputFileName = "" Then Return
-                    Dim outputPort As System.Reflection.FieldInfo
-                    Dim settingsType As Type = GetType(System.Drawing.Printing.PrinterSettings)
-                    ' Writes the chosen file name into the non-public outputPort field of
-                    ' PrinterSettings by reflection, so this depends on that field name inside the
-                    ' framework's PrinterSettings.
-                    outputPort = settingsType.GetField("outputPort", Reflection.BindingFlags.Instance Or _
-                                               Reflection.BindingFlags.NonPublic)
-                    outputPort.SetValue(Me.printDocument.PrinterSettings, outputFileName)
+                    ' The print goes to the chosen file.
+                    Me.printDocument.PrinterSettings.PrintFileName = outputFileName
                 End If
 
                 System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
