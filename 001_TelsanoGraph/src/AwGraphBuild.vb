@@ -141,6 +141,11 @@ Partial Public Class AwGraphBuild
                 ' Page count is items divided by interval, rounded up. Example: last index 24
                 ' and interval 10 give ceiling(25/10) = 3.
                 _pageCount = CInt(Math.Ceiling(CSng(_lastItemIndex + 1) / CSng(_pageBreakInterval)))
+                ' The arrays and the current page (kept, or the last page) follow the new interval.
+                Do While (_dataArrayLen < _lastItemIndex + _pageBreakInterval)
+                    Call dataArrayExpand()
+                Loop
+                Call MovePage(_currentPageNumber, False)
                 Call drawGraphDisplayPanel()
             End If
         End Set
@@ -755,10 +760,12 @@ Partial Public Class AwGraphBuild
         ' when drawing to a Graphics other than the panel's.
         _graphPrintSize = size
 
-        ' Print plot area is the requested size minus the scaled margins. Example: width 600
-        ' with margins 15 and 9 gives 576.
-        _plotAreaWidth_p = _graphPrintSize.Width - (_printSettings_sync.PlotAreaMarginLeft + _printSettings_sync.PlotAreaMarginRight)
-        _plotAreaHeight_p = _graphPrintSize.Height - (_printSettings_sync.PlotAreaMarginTop + _printSettings_sync.PlotAreaMarginBottom)
+        ' Print plot area is the requested size minus the margins that place it: PrintSettings'
+        ' when UsePrintSettings is True, else the scaled ones. Example: width 600 with margins 15
+        ' and 9 gives 576.
+        Dim margins As AwPrintSettings = If(_usePrintSettings, _printSettings, _printSettings_sync)
+        _plotAreaWidth_p = _graphPrintSize.Width - (margins.PlotAreaMarginLeft + margins.PlotAreaMarginRight)
+        _plotAreaHeight_p = _graphPrintSize.Height - (margins.PlotAreaMarginTop + margins.PlotAreaMarginBottom)
 
         Call drawGraph(g, pageIndex)
 
@@ -923,10 +930,16 @@ Partial Public Class AwGraphBuild
     Private Sub displayPanelInitialize()
 
         ' The bitmap matches the panel size. Plot size is the panel minus the margins, for
-        ' example 400 - (50 + 20) = 330.
+        ' example 400 - (50 + 20) = 330. A panel without a size (a minimized form) keeps the old
+        ' bitmap, since a Bitmap needs one.
+        If (_displayPanel.Width = 0 OrElse _displayPanel.Height = 0) Then Exit Sub
+        ' The old bitmap and its Graphics are released once the new ones replace them.
+        Dim oldBitmap As Bitmap = _bmpDisplayPanel
+        If (_graphicsDisplayPanel IsNot Nothing) Then _graphicsDisplayPanel.Dispose()
         _bmpDisplayPanel = New Bitmap(_displayPanel.Width, _displayPanel.Height)
         _graphicsDisplayPanel = Graphics.FromImage(_bmpDisplayPanel)
         _displayPanel.Image = _bmpDisplayPanel
+        If (oldBitmap IsNot Nothing) Then oldBitmap.Dispose()
 
         _plotAreaWidth = _displayPanel.Width - (_plotAreaMarginLeft + _plotAreaMarginRight)
         _plotAreaHeight = _displayPanel.Height - (_plotAreaMarginTop + _plotAreaMarginBottom)
@@ -1327,10 +1340,9 @@ Partial Public Class AwGraphBuild
             plotAreaWidth = _plotAreaWidth_p
             plotAreaHeight = _plotAreaHeight_p
 
-            _valueLabelFontHeight = g.MeasureString(" ", _printSettings.ValueLabelFont).Height
-            _itemLabelFontHeight = g.MeasureString(" ", _printSettings.ItemLabelFont).Height
-
             If (_usePrintSettings) Then
+                _valueLabelFontHeight = g.MeasureString(" ", _printSettings.ValueLabelFont).Height
+                _itemLabelFontHeight = g.MeasureString(" ", _printSettings.ItemLabelFont).Height
                 marginLeft = _printSettings.PlotAreaMarginLeft
                 marginTop = _printSettings.PlotAreaMarginTop
                 printGraphAreaBackColor = _printSettings.GraphAreaBackColor

@@ -276,9 +276,14 @@ namespace Telsano.Graph
 				if (0 < value)
 				{
 					this._pageBreakInterval = value;
-					// Changing the interval recalculates the page count but does not move the
-					// current page's first item.
+					// Changing the interval recalculates the page count, the arrays' capacity and
+					// the current page's first item (the page is kept, or becomes the last page).
 					this._pageCount = (int)Math.Ceiling((float)(this._lastItemIndex + 1) / (float)this._pageBreakInterval);
+					while (this._dataArrayLen < this._lastItemIndex + this._pageBreakInterval)
+					{
+						this.dataArrayExpand();
+					}
+					this.MovePage(this._currentPageNumber, false);
 					this.drawGraphDisplayPanel();
 				}
 			}
@@ -1037,10 +1042,11 @@ namespace Telsano.Graph
 		{
 			this._graphPrintLocation = location;
 			this._graphPrintSize = size;
-			// Print plot-area sizes are derived from the synchronised margins, even when
-			// UsePrintSettings selects other margins.
-			this._plotAreaWidth_p = this._graphPrintSize.Width - (this._printSettings_sync.PlotAreaMarginLeft + this._printSettings_sync.PlotAreaMarginRight);
-			this._plotAreaHeight_p = this._graphPrintSize.Height - (this._printSettings_sync.PlotAreaMarginTop + this._printSettings_sync.PlotAreaMarginBottom);
+			// Print plot-area sizes are derived from the margins that place the plot area: the
+			// print settings' when UsePrintSettings is true, else the synchronised ones.
+			AwPrintSettings margins = this._usePrintSettings ? this._printSettings : this._printSettings_sync;
+			this._plotAreaWidth_p = this._graphPrintSize.Width - (margins.PlotAreaMarginLeft + margins.PlotAreaMarginRight);
+			this._plotAreaHeight_p = this._graphPrintSize.Height - (margins.PlotAreaMarginTop + margins.PlotAreaMarginBottom);
 			this.drawGraph(g, pageIndex);
 		}
 		//##############################################
@@ -1280,9 +1286,18 @@ namespace Telsano.Graph
 		//================================
 		private void displayPanelInitialize()
 		{
+			// A panel without a size (a minimized form) keeps the old bitmap, since a Bitmap needs one.
+			if (this._displayPanel.Width == 0 || this._displayPanel.Height == 0)
+			{
+				return;
+			}
+			// The old bitmap and its Graphics are released once the new ones replace them.
+			Bitmap oldBitmap = this._bmpDisplayPanel;
+			if (this._graphicsDisplayPanel != null) this._graphicsDisplayPanel.Dispose();
 			this._bmpDisplayPanel = new Bitmap(this._displayPanel.Width, this._displayPanel.Height);
 			this._graphicsDisplayPanel = Graphics.FromImage(this._bmpDisplayPanel);
 			this._displayPanel.Image = this._bmpDisplayPanel;
+			if (oldBitmap != null) oldBitmap.Dispose();
 
 			//プロットエリアの大きさ
 			this._plotAreaWidth = this._displayPanel.Width - (this._plotAreaMarginLeft + this._plotAreaMarginRight);
@@ -1770,13 +1785,12 @@ namespace Telsano.Graph
 				printTop = this._graphPrintLocation.Y;
 				plotAreaWidth = this._plotAreaWidth_p;
 				plotAreaHeight = this._plotAreaHeight_p;
-				// When printing, the heights are always taken from the print settings fonts, even
-				// when UsePrintSettings is false and the labels themselves use the screen fonts.
-				this._valueLabelFontHeight = g.MeasureString(" ", this._printSettings.ValueLabelFont).Height;
-				this._itemLabelFontHeight = g.MeasureString(" ", this._printSettings.ItemLabelFont).Height;
-
 				if (this._usePrintSettings == true)
 				{
+					// The labels are drawn with the print settings fonts, so their heights are
+					// taken from them; otherwise the screen fonts' heights stand.
+					this._valueLabelFontHeight = g.MeasureString(" ", this._printSettings.ValueLabelFont).Height;
+					this._itemLabelFontHeight = g.MeasureString(" ", this._printSettings.ItemLabelFont).Height;
 					plotAreaLeft = this._printSettings.PlotAreaMarginLeft;
 					plotAreaTop = this._printSettings.PlotAreaMarginTop;
 					printAreaBackCol = this._printSettings.GraphAreaBackColor;

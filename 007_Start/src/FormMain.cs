@@ -844,7 +844,9 @@ namespace Start
 			try
 			{
 				// A failure to start is swallowed without any message.
-				Process.Start(Application.StartupPath + @"\" + _targetFileName );
+				// The probed file itself, joined with this system's separator, which names the
+				// folder of the program started.
+				Process.Start(Application.StartupPath + Path.DirectorySeparatorChar + _targetFileName + ".exe" );
 			}
 			catch
 			{

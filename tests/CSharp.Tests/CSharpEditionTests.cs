@@ -64,6 +64,11 @@ namespace Tests
 			Assert.Equal(-4.5f, graph.GetValue(2, 1));
 			Assert.True(float.IsNaN(graph.GetValue(2, 2)));
 			Assert.Equal("two", graph.GetItemText(2));
+			string file = Path.GetTempFileName();
+			Assert.True((bool)Program.Call(frm, "writeData", file));
+			Click(frm, "buttonReset_Click");
+			Assert.True((bool)Program.Call(frm, "readData", file));
+			Assert.Equal(-4.5f, graph.GetValue(2, 1));
 			Program.Field<RadioButton>(frm, "radioColor2").Checked = true;
 			Assert.Equal(Color.Black, graph.GraphAreaBackColor);
 			frm.Dispose();
@@ -71,6 +76,15 @@ namespace Tests
 
 		[Fact]
 		public void DataSavedByEitherProfessionalEditionOpensInTheOther()
+		{
+			// A culture whose decimal comma is the files' field separator.
+			var culture = System.Threading.Thread.CurrentThread.CurrentCulture;
+			System.Threading.Thread.CurrentThread.CurrentCulture = new System.Globalization.CultureInfo("de-DE");
+			try { SaveInOneOpenInTheOther(); }
+			finally { System.Threading.Thread.CurrentThread.CurrentCulture = culture; }
+		}
+
+		static void SaveInOneOpenInTheOther()
 		{
 			var vbForm = new vbn::NetGraph.FormMain();
 			Program.Answering(DialogResult.No, vbForm.Show);
@@ -86,6 +100,7 @@ namespace Tests
 			string again = Path.GetTempFileName();
 			Assert.True((bool)Program.Call(frm, "writeData", again));
 			Assert.True((bool)Program.Call(vbForm, "readData", again));
+			Assert.Equal(9.25f, vbGraph.GetType().GetMethod("GetValue").Invoke(vbGraph, new object[] { 1, 2 }));
 
 			string wrongVersion = Path.GetTempFileName();
 			File.WriteAllText(wrongVersion, File.ReadAllText(file).Replace("<DataVersion>", "<DataVersion>0"));

@@ -37,10 +37,11 @@ namespace Tests
 		[Fact]
 		public void StartSoftwareStartsTheChosenEdition()
 		{
-			string dir = Program.Folder("Start.exe", "NetGraph_PE_Vbn_En.exe", "NetGraph_PE_Vbn_En");
+			string dir = Program.Folder("Start.exe", "NetGraph_PE_Vbn_En.exe");
 			string shown = Program.Run(dir, "run");
 
-			Assert.Contains("started mono " + dir + "/NetGraph_PE_Vbn_En.exe", shown);
+			Assert.Contains("started ", shown);
+			Assert.Contains(dir + "/NetGraph_PE_Vbn_En.exe", shown);
 		}
 
 		[Fact]

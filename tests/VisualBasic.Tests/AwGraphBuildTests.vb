@@ -1,12 +1,79 @@
+Imports System.IO
+Imports System.Reflection
 Imports Telsano.Graph
 
 Namespace Tests
-''' <summary>The rules of part 005's AwGraphBuild that every edition's jobs rest on.</summary>
+''' <summary>
+''' The rules of part 005's AwGraphBuild that every edition's jobs rest on; the theories run them
+''' on the builder of the same name in each part that has its own (late-bound, from bin/).
+''' </summary>
 Public Class AwGraphBuildTests
 
     Private Shared Function NewBuild() As AwGraphBuild
         Return New AwGraphBuild(New PictureBox With {.Size = New Size(400, 300)})
     End Function
+
+    Private Shared Function NewBuildOf(ByVal file As String) As Object
+        Dim part As [Assembly] = If(file = "", GetType(AwGraphBuild).Assembly, [Assembly].LoadFrom(Path.Combine(Bin, file)))
+        Return Activator.CreateInstance(part.GetType("Telsano.Graph.AwGraphBuild"), New PictureBox With {.Size = New Size(400, 300)})
+    End Function
+
+    <Theory>
+    <InlineData("")>
+    <InlineData("NetGraph_SE_VB2005_En.exe")>
+    <InlineData("NetGraph_PE_CS2005_En.exe")>
+    <InlineData("TelsanoGraph.dll")>
+    Public Sub AnIntervalChangeKeepsTheCurrentPageAndRoomForIt(ByVal file As String)
+        Dim b As Object = NewBuildOf(file)
+        b.PageBreakInterval = 10
+        b.SetValue(30, 0, 1.0F, False)
+        b.MovePage(2, False)
+        b.PageBreakInterval = 5
+        Assert.Equal(2, b.CurrentPageNumber)
+        For i As Integer = 1 To 9
+            b.MoveNextPage(False)
+        Next
+        Assert.Equal(7, b.CurrentPageNumber)
+        b.PageBreakInterval = 100
+        Assert.Equal(1, b.CurrentPageNumber)
+        b.SetValue(10000, 0, 1.0F, False)
+        b.PageBreakInterval = 1000
+        Assert.True(Single.IsNaN(b.GetValue(10999, 0)))
+    End Sub
+
+    <Theory>
+    <InlineData("")>
+    <InlineData("NetGraph_SE_VB2005_En.exe")>
+    <InlineData("NetGraph_PE_CS2005_En.exe")>
+    <InlineData("TelsanoGraph.dll")>
+    Public Sub PrintingSizesThePlotAreaAndLabelsByTheSettingsInUseAndAPanelMayBeEmpty(ByVal file As String)
+        Dim b As Object = NewBuildOf(file)
+        b.PrintSettings.PlotAreaMarginLeft = 20.0F
+        b.PrintSettings.PlotAreaMarginRight = 20.0F
+        b.PrintSettings.PlotAreaBorderLineColor = Color.Blue
+        b.PrintSettings.ValueLabelFont = New Font(FontFamily.GenericSansSerif, 40.0F)
+        b.UsePrintSettings = True
+        Dim page As New Bitmap(300, 200)
+        Using g As Graphics = Graphics.FromImage(page)
+            b.PrintGraph(g, 0, New PointF(0, 0), New SizeF(300, 200))
+            Dim right As Integer = -1
+            For x As Integer = 0 To page.Width - 1
+                For y As Integer = 0 To page.Height - 1
+                    If page.GetPixel(x, y).ToArgb() = Color.Blue.ToArgb() Then right = x
+                Next
+            Next
+            Assert.InRange(right, 278, 282)
+
+            b.UsePrintSettings = False
+            b.PrintGraph(g, 0, New PointF(0, 0), New SizeF(300, 200))
+            Assert.Equal(g.MeasureString(" ", CType(b.ValueLabelFont, Font)).Height, CSng(Field(b, "_valueLabelFontHeight")))
+        End Using
+
+        Dim panel As PictureBox = CType(Field(b, "_displayPanel"), PictureBox)
+        panel.Size = Size.Empty
+        panel.Size = New Size(200, 100)
+        Assert.Equal(New Size(200, 100), panel.Image.Size)
+    End Sub
 
     <Fact>
     Public Sub ValueRangeRejectsAnEmptyRangeAndKeepsTheBaseInside()

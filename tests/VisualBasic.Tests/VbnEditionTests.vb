@@ -90,6 +90,11 @@ Public Class VbnEditionTests
         For row As Integer = 0 To 3
             Assert.Equal(row + 10.0F, Graph(frm).GetValue(row, 0))
         Next
+        Dim file As String = Path.GetTempFileName()
+        Assert.True(CBool(Invoke(frm, "writeData", file)))
+        Click(frm, "buttonReset_Click")
+        Assert.True(CBool(Invoke(frm, "readData", file)))
+        Assert.Equal(13.0F, Graph(frm).GetValue(3, 0))
         frm.Dispose()
     End Sub
 
@@ -171,6 +176,23 @@ Public Class VbnEditionTests
             preview.Close()
         Next
         frm.Dispose()
+    End Sub
+
+    <Theory>
+    <InlineData("")>
+    <InlineData("Telsano.dll")>
+    Public Sub ThePaperSizeReadsBackWhatItWritesInACultureWithADecimalComma(ByVal library As String)
+        Dim part As Reflection.Assembly = If(library = "", GetType(AwPrintPreview).Assembly, Reflection.Assembly.LoadFrom(Path.Combine(Bin, library)))
+        Dim converter As ComponentModel.TypeConverter = ComponentModel.TypeDescriptor.GetProperties(part.GetType("Telsano.PrintPreview.AwPrintPreview"))("PaperSize").Converter
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Dim size As AwPaperSizeF = CType(converter.ConvertFromString(converter.ConvertToString(New AwPaperSizeF(210.5F, 297.25F))), AwPaperSizeF)
+            Assert.Equal(210.5F, size.Width)
+            Assert.Equal(297.25F, size.Height)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
     End Sub
 
     <Fact>

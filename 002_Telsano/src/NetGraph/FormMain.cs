@@ -54,9 +54,10 @@ namespace NetGraph
 			int index = 0;
 			if (fileName != "")
 			{
+				FileStream fs = null;
 				try
 				{
-					FileStream fs = new FileStream(fileName, FileMode.Open, FileAccess.Read);
+					fs = new FileStream(fileName, FileMode.Open, FileAccess.Read);
 					XmlTextReader textReader = new XmlTextReader(fs);
 					// No resolver is set, so external DTDs and entities are not fetched while
 					// reading.
@@ -119,9 +120,11 @@ namespace NetGraph
 											{
 												// An empty field leaves that cell without a value,
 												// so gaps written by writeData survive a round trip.
+												// Values use the invariant culture, as writeData
+												// writes them, so a decimal comma never splits one.
 												if (db[i] != "")
 												{
-													awGraph1.SetValue(index, i, float.Parse(db[i]), false);
+													awGraph1.SetValue(index, i, float.Parse(db[i], System.Globalization.CultureInfo.InvariantCulture), false);
 												}
 											}
 										}
@@ -151,6 +154,7 @@ namespace NetGraph
 				catch
 				{
 					ret = false;
+					if (fs != null) fs.Close();
 				}
 			}
 			else
@@ -208,7 +212,7 @@ namespace NetGraph
 							// in their series position.
 							if (!v.Equals(float.NaN))
 							{
-								str += v.ToString() + ",";
+								str += v.ToString(System.Globalization.CultureInfo.InvariantCulture) + ",";
 							}
 							else
 							{
@@ -230,6 +234,8 @@ namespace NetGraph
 				catch
 				{
 					ret = false;
+					// Releases the file; a flush that fails again is ignored.
+					try { if (fs != null) fs.Close(); } catch { }
 				}
 				finally
 				{
@@ -653,8 +659,10 @@ namespace NetGraph
 			{
 				awGraph1.ClearValue((int)numericSetIndex.Value, 2, false);
 			}
-			// Writes to the position chosen in numericSetIndex, independent of _entryItemIndex.
+			// Writes to the position chosen in numericSetIndex. One at or past _entryItemIndex moves
+			// it on, so saving includes the item and automatic input continues after it.
 			awGraph1.SetItemText((int)numericSetIndex.Value, textItemText.Text, false);
+			if (_entryItemIndex <= (int)numericSetIndex.Value) _entryItemIndex = (int)numericSetIndex.Value + 1;
 			if (checkKeepLast.Checked == true)
 			{
 				awGraph1.MoveLastPage(false);

@@ -234,12 +234,13 @@ Namespace PrintPreview
             Public Overrides Function ConvertFrom(ByVal context As ITypeDescriptorContext, ByVal culture As System.Globalization.CultureInfo, ByVal value As Object) As Object
                 If TypeOf (value) Is String Then
                     Dim s As String = CStr(value)
-                    ' Input needs at least two comma-separated parts, or indexing throws. Numbers
-                    ' parse with the current culture.
-                    Dim ws() As String = s.Split(New Char() {","c})
+                    ' Input needs at least two parts split by the culture's list separator, or
+                    ' indexing throws. Numbers parse with the same culture.
+                    If culture Is Nothing Then culture = System.Globalization.CultureInfo.CurrentCulture
+                    Dim ws() As String = s.Split(culture.TextInfo.ListSeparator.ToCharArray())
                     Dim sizeF As New AwPaperSizeF(A4_WIDTH, A4_HEIGHT)
-                    sizeF.Width = Single.Parse(ws(0).Trim())
-                    sizeF.Height = Single.Parse(ws(1).Trim())
+                    sizeF.Width = Single.Parse(ws(0).Trim(), culture)
+                    sizeF.Height = Single.Parse(ws(1).Trim(), culture)
                     Return (sizeF)
                 Else
                     Return (MyBase.ConvertFrom(context, culture, value))
@@ -248,8 +249,9 @@ Namespace PrintPreview
             Public Overrides Function ConvertTo(ByVal context As ITypeDescriptorContext, ByVal culture As System.Globalization.CultureInfo, ByVal value As Object, ByVal destinationType As Type) As Object
                 If destinationType Is GetType(String) Then
                     Dim sizeF As AwPaperSizeF = DirectCast(value, AwPaperSizeF)
-                    ' Formats with the current culture, matching the parse in ConvertFrom.
-                    Return (sizeF.Width.ToString() + ", " + sizeF.Height.ToString())
+                    ' Formats with the given culture, matching the parse in ConvertFrom.
+                    If culture Is Nothing Then culture = System.Globalization.CultureInfo.CurrentCulture
+                    Return (sizeF.Width.ToString(culture) + culture.TextInfo.ListSeparator + " " + sizeF.Height.ToString(culture))
                 Else
                     Return (MyBase.ConvertTo(context, culture, value, destinationType))
                 End If

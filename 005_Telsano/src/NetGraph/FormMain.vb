@@ -65,9 +65,10 @@ Namespace NetGraph
             ' An empty name counts as a failure, but the graph has already been reset, so the old
             ' data is gone either way.
             If fileName <> "" Then
+                Dim fs As FileStream = Nothing
                 Try
                     ' Create a file stream.
-                    Dim fs As New FileStream(fileName, FileMode.Open, FileAccess.Read)
+                    fs = New FileStream(fileName, FileMode.Open, FileAccess.Read)
 
                     ' Create a  XmlTextReader.
                     Dim xtr As New XmlTextReader(fs)
@@ -128,8 +129,9 @@ Namespace NetGraph
                                                 ' NaN.
                                                 If array1(n) <> "" Then
                                                     ' Single.Parse and the ToString in writeData both
-                                                    ' use the current culture.
-                                                    awGraph1.SetValue(i, n, Single.Parse(array1(n)), False)
+                                                    ' use the invariant culture, whose decimal point
+                                                    ' is not the field separator.
+                                                    awGraph1.SetValue(i, n, Single.Parse(array1(n), Globalization.CultureInfo.InvariantCulture), False)
                                                 End If
                                             End If
                                         Next
@@ -150,13 +152,14 @@ Namespace NetGraph
                         End If
                     Loop
 
-                    ' Reader then stream. Both closes are skipped if an exception is thrown above.
+                    ' Reader then stream. If an exception is thrown above, the Catch closes the stream.
                     xtr.Close()
 
                     fs.Close()
 
                 Catch ex As Exception
                     result = False
+                    If fs IsNot Nothing Then fs.Close()
                 End Try
             Else
                 result = False
@@ -228,7 +231,7 @@ Namespace NetGraph
                             ' Single.Equals, unlike =, treats NaN as equal to NaN. An unset point
                             ' is therefore written as an empty field.
                             If Not (fValue.Equals(Single.NaN)) Then
-                                dString += fValue.ToString() + ","
+                                dString += fValue.ToString(Globalization.CultureInfo.InvariantCulture) + ","
                             Else
                                 dString += ","
                             End If
@@ -249,9 +252,14 @@ Namespace NetGraph
 
                 Catch ex As Exception
                     result = False
+                    ' Releases the file; a flush that fails again is ignored.
+                    Try
+                        If fs IsNot Nothing Then fs.Close()
+                    Catch
+                    End Try
 
                 Finally
-                    ' Only drops the references. Closing happens in the Try block.
+                    ' Only drops the references. Closing happens in the Try and Catch blocks.
                     xtw = Nothing
                     fs = Nothing
 
@@ -317,8 +325,7 @@ Namespace NetGraph
                     _itemPlus3 = 7
                 End If
 
-                ' Writes at _entryItemIndex, which may overwrite values typed by hand at that
-                ' index.
+                ' Writes at _entryItemIndex, which manual input keeps past the items typed by hand.
                 awGraph1.SetValue(_entryItemIndex, 0, _currentItemValue1, False)
                 awGraph1.SetValue(_entryItemIndex, 1, _currentItemValue2, False)
                 awGraph1.SetValue(_entryItemIndex, 2, _currentItemValue3, False)
@@ -633,9 +640,10 @@ Namespace NetGraph
                 awGraph1.ClearValue(Convert.ToInt32(numericSetIndex.Value), 2, False)
             End If
 
-            ' Manual input does not change _entryItemIndex, so automatic input and saving ignore
-            ' it.
+            ' An item at or past _entryItemIndex moves it on, so saving includes the item and
+            ' automatic input continues after it.
             awGraph1.SetItemText(Convert.ToInt32(numericSetIndex.Value), textItemText.Text, False)
+            If _entryItemIndex <= numericSetIndex.Value Then _entryItemIndex = Convert.ToInt32(numericSetIndex.Value) + 1
 
             If checkKeepLast.Checked = True Then
                 awGraph1.MoveLastPage(False)

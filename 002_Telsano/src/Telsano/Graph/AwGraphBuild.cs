@@ -231,10 +231,15 @@ namespace Telsano.Graph
 				{
 					_pageBreakInterval = value;
 					// The page count is recomputed from the data length. For example, 250 items
-					// (last index 249) with interval 100 gives 3 pages. Current page indices are
-					// not adjusted.
+					// (last index 249) with interval 100 gives 3 pages. The arrays and the current
+					// page (kept, or the last page) follow.
 					_pageCount = (int)System.Math.Ceiling(
 						(float)(_lastItemIndex + 1) / (float)_pageBreakInterval);
+					while(_dataArrayLen < _lastItemIndex + _pageBreakInterval)
+					{
+						dataArrayExpand();
+					}
+					this.MovePage(_currentPageNumber, false);
 					this.drawGraphDisplayPanel();
 				}
 			}
@@ -977,14 +982,15 @@ namespace Telsano.Graph
 		{
 			_graphPrintLocation = new PointF(0f, 0f);
 			_graphPrintSize = _paperSize;
-			// Print plot size is the target size minus the sync print margins. These margins apply
-			// even when UsePrintSettings is true and other print margins are used.
+			// Print plot size is the target size minus the margins that place it: the print
+			// settings' when UsePrintSettings is true, else the sync print margins.
+			AwPrintSettings margins = _usePrintSettings ? _printSettings : _printSettings_sync;
 			_plotAreaWidth_p = _graphPrintSize.Width
-				- (_printSettings_sync.PlotAreaMarginLeft 
-				+ _printSettings_sync.PlotAreaMarginRight);
+				- (margins.PlotAreaMarginLeft 
+				+ margins.PlotAreaMarginRight);
 			_plotAreaHeight_p = _graphPrintSize.Height
-				- (_printSettings_sync.PlotAreaMarginTop 
-				+ _printSettings_sync.PlotAreaMarginBottom);
+				- (margins.PlotAreaMarginTop 
+				+ margins.PlotAreaMarginBottom);
 
 			this.drawGraph(g, pageIndex);
 		}
@@ -994,12 +1000,13 @@ namespace Telsano.Graph
 		{
 			_graphPrintLocation = location;
 			_graphPrintSize = size;
+			AwPrintSettings margins = _usePrintSettings ? _printSettings : _printSettings_sync;
 			_plotAreaWidth_p = _graphPrintSize.Width
-				- (_printSettings_sync.PlotAreaMarginLeft 
-				+ _printSettings_sync.PlotAreaMarginRight);
+				- (margins.PlotAreaMarginLeft 
+				+ margins.PlotAreaMarginRight);
 			_plotAreaHeight_p = _graphPrintSize.Height
-				- (_printSettings_sync.PlotAreaMarginTop 
-				+ _printSettings_sync.PlotAreaMarginBottom);
+				- (margins.PlotAreaMarginTop 
+				+ margins.PlotAreaMarginBottom);
 
 			this.drawGraph(g, pageIndex);
 		}
@@ -1196,12 +1203,21 @@ namespace Telsano.Graph
 		private void displayPanelInitialize()
 		{
 			// The bitmap always matches the current panel size. It is recreated on every resize or
-			// margin change so the plot area size stays in step.
+			// margin change so the plot area size stays in step. A panel without a size (a
+			// minimized form) keeps the old bitmap, since a Bitmap needs one.
+			if(_displayPanel.Width == 0 || _displayPanel.Height == 0)
+			{
+				return;
+			}
+			// The old bitmap and its Graphics are released once the new ones replace them.
+			Bitmap oldBitmap = _bmpDisplayPanel;
+			if(_graphicsDisplayPanel != null) _graphicsDisplayPanel.Dispose();
 			_bmpDisplayPanel 
 				= new Bitmap(_displayPanel.Width, _displayPanel.Height);
 			_graphicsDisplayPanel 
 				= System.Drawing.Graphics.FromImage(_bmpDisplayPanel);
 			_displayPanel.Image = _bmpDisplayPanel;
+			if(oldBitmap != null) oldBitmap.Dispose();
 
 			_plotAreaWidth = _displayPanel.Width
 				- (_plotAreaMarginLeft + _plotAreaMarginRight);
@@ -1677,8 +1693,8 @@ namespace Telsano.Graph
 			plotAreaBackColor = _plotAreaBackColor;		// for DisplayPanel
 
 			// Label heights come from measuring one space on the target Graphics, so screen and
-			// printer each get their own font height. For printing, the print-settings fonts are
-			// always measured.
+			// printer each get their own font height. For printing with the print settings, their
+			// fonts are measured.
 			_valueLabelFontHeight
 				= g.MeasureString(" ", _valueLabelFont).Height;
 			_itemLabelFontHeight
@@ -1693,13 +1709,12 @@ namespace Telsano.Graph
 				plotAreaWidth = _plotAreaWidth_p;
 				plotAreaHeight = _plotAreaHeight_p;
 
-				_valueLabelFontHeight = 
-					g.MeasureString(" ", _printSettings.ValueLabelFont).Height;
-				_itemLabelFontHeight
-					= g.MeasureString(" ", _printSettings.ItemLabelFont).Height;
-
 				if(_usePrintSettings)
 				{
+					_valueLabelFontHeight = 
+						g.MeasureString(" ", _printSettings.ValueLabelFont).Height;
+					_itemLabelFontHeight
+						= g.MeasureString(" ", _printSettings.ItemLabelFont).Height;
 					plotAreaMarginLeft = _printSettings.PlotAreaMarginLeft;
 					plotAreaMarginTop = _printSettings.PlotAreaMarginTop;
 					graphAreaBackColor = _printSettings.GraphAreaBackColor;

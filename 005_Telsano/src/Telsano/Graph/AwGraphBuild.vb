@@ -267,11 +267,15 @@ Public Class AwGraphBuild
         End Get
 
         Set(ByVal Value As Integer)
-            ' Must be positive because it divides the page and slot calculations. PageCount is
-            ' recomputed at once.
+            ' Must be positive because it divides the page and slot calculations. PageCount, the
+            ' capacity and the current page (kept, or the last page) follow at once.
             If 0 < Value Then
                 _pageBreakInterval = Value
                 _pageCount = CInt(System.Math.Ceiling(CSng(_lastItemIndex + 1) / _pageBreakInterval))
+                While (_dataArrayLen < (_lastItemIndex + _pageBreakInterval))
+                    dataArrayExpand()
+                End While
+                MovePage(_currentPageNumber, False)
                 drawGraphDisplayPanel()
             End If
         End Set
@@ -907,23 +911,26 @@ Public Class AwGraphBuild
         drawGraphDisplayPanel()
     End Sub
     ''' <summary>
-    ''' Prints one page over the whole paper. The plot size always comes from the synced margins.
-    ''' Example: paper 800 wide with synced margins of 15 and 6 gives 779. The drawing helpers read
+    ''' Prints one page over the whole paper. The plot size comes from the margins that place it:
+    ''' PrintSettings' when UsePrintSettings is True, else the synced ones. Example: paper 800 wide
+    ''' with margins of 15 and 6 gives 779. The drawing helpers read
     ''' the fields set here, so they must be set before drawGraph.
     ''' </summary>
     Public Overloads Sub PrintGraph(ByVal g As System.Drawing.Graphics, ByVal pageIndex As Integer)
         _graphPrintLocation = New PointF(0, 0)
         _graphPrintSize = _paperSize
-        _plotAreaWidth_p = _graphPrintSize.Width - (_printSettings_sync.PlotAreaMarginLeft + _printSettings_sync.PlotAreaMarginRight)
-        _plotAreaHeight_p = _graphPrintSize.Height - (_printSettings_sync.PlotAreaMarginTop + _printSettings_sync.PlotAreaMarginBottom)
+        Dim margins As AwPrintSettings = If(_usePrintSettings, _printSettings, _printSettings_sync)
+        _plotAreaWidth_p = _graphPrintSize.Width - (margins.PlotAreaMarginLeft + margins.PlotAreaMarginRight)
+        _plotAreaHeight_p = _graphPrintSize.Height - (margins.PlotAreaMarginTop + margins.PlotAreaMarginBottom)
         drawGraph(g, pageIndex)
     End Sub
     Public Overloads Sub PrintGraph(ByVal g As System.Drawing.Graphics, ByVal pageIndex As Integer, _
                                     ByVal location As PointF, ByVal size As SizeF)
         _graphPrintLocation = location
         _graphPrintSize = size
-        _plotAreaWidth_p = _graphPrintSize.Width - (_printSettings_sync.PlotAreaMarginLeft + _printSettings_sync.PlotAreaMarginRight)
-        _plotAreaHeight_p = _graphPrintSize.Height - (_printSettings_sync.PlotAreaMarginTop + _printSettings_sync.PlotAreaMarginBottom)
+        Dim margins As AwPrintSettings = If(_usePrintSettings, _printSettings, _printSettings_sync)
+        _plotAreaWidth_p = _graphPrintSize.Width - (margins.PlotAreaMarginLeft + margins.PlotAreaMarginRight)
+        _plotAreaHeight_p = _graphPrintSize.Height - (margins.PlotAreaMarginTop + margins.PlotAreaMarginBottom)
         drawGraph(g, pageIndex)
     End Sub
 
@@ -1101,14 +1108,20 @@ Public Class AwGraphBuild
     ''' <summary>
     ''' Rebuilds the off-screen bitmap and its Graphics at the panel's current size. This is needed
     ''' after a resize or margin change, since the plot size and the pixel map depend on both. The
-    ''' panel needs a non-zero width and height for the Bitmap constructor.
+    ''' Bitmap constructor needs a non-zero width and height, so a panel without them (a minimized
+    ''' form) keeps the old bitmap until it has a size again.
     ''' </summary>
     Private Sub displayPanelInitialize()
 
+        If _displayPanel.Width = 0 OrElse _displayPanel.Height = 0 Then Exit Sub
+        ' The old bitmap and its Graphics are released once the new ones replace them.
+        Dim oldBitmap As Bitmap = _bmpDisplayPanel
+        If _graphicsDisplayPanel IsNot Nothing Then _graphicsDisplayPanel.Dispose()
         ' 初期化
         _bmpDisplayPanel = New Bitmap(_displayPanel.Width, _displayPanel.Height)
         _graphicsDisplayPanel = Graphics.FromImage(_bmpDisplayPanel)
         _displayPanel.Image = _bmpDisplayPanel
+        If oldBitmap IsNot Nothing Then oldBitmap.Dispose()
         ' The margin setters keep this width and height above zero.
         _plotAreaWidth = _displayPanel.Width - (_plotAreaMarginLeft + _plotAreaMarginRight)
         _plotAreaHeight = _displayPanel.Height - (_plotAreaMarginTop + _plotAreaMarginBottom)
@@ -1553,14 +1566,13 @@ Public Class AwGraphBuild
             plotAreaWidth = _plotAreaWidth_p
             plotAreaHeight = _plotAreaHeight_p
 
-            ' 項目ラベルのフォント高さを取得
-            _valueLabelFontHeight = g.MeasureString(" ", _printSettings.ValueLabelFont).Height
-            ' When printing, heights always come from the PrintSettings fonts, whatever
-            ' UsePrintSettings says.
-            _itemLabelFontHeight = g.MeasureString(" ", _printSettings.ItemLabelFont).Height
-
             If _usePrintSettings = True Then
                 ' PrintSettingsを使う設定の場合
+                ' 項目ラベルのフォント高さを取得
+                ' When printing with PrintSettings, heights come from its fonts, which draw the
+                ' labels.
+                _valueLabelFontHeight = g.MeasureString(" ", _printSettings.ValueLabelFont).Height
+                _itemLabelFontHeight = g.MeasureString(" ", _printSettings.ItemLabelFont).Height
                 ' Print(Plot Area Size)
                 plotAreaMarginLeft = _printSettings.PlotAreaMarginLeft
                 plotAreaMarginTop = _printSettings.PlotAreaMarginTop

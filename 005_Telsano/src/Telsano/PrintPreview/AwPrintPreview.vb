@@ -1269,12 +1269,14 @@ Namespace Telsano.PrintPreview
             Public Overloads Overrides Function ConvertFrom(ByVal context As ITypeDescriptorContext, ByVal culture As CultureInfo, ByVal value As Object) As Object
                 If TypeOf value Is String Then
                     Dim s As String = CStr(value)
-                    ' Expects "width, height" in millimetres, as ConvertTo writes it. A string
-                    ' without a comma, or with a part that is not a number, throws.
-                    Dim ss() As String = s.Split(","c)
+                    ' Expects "width, height" in millimetres, as ConvertTo writes it with the
+                    ' culture's list separator and numbers. A string without the separator, or with
+                    ' a part that is not a number, throws.
+                    If culture Is Nothing Then culture = CultureInfo.CurrentCulture
+                    Dim ss() As String = s.Split(culture.TextInfo.ListSeparator.ToCharArray())
                     Dim pp As New AwPaperSizeF(210, 297)
-                    pp.Width = Single.Parse(ss(0).Trim())
-                    pp.Height = Single.Parse(ss(1).Trim())
+                    pp.Width = Single.Parse(ss(0).Trim(), culture)
+                    pp.Height = Single.Parse(ss(1).Trim(), culture)
                     Return pp
                 End If
                 Return MyBase.ConvertFrom(context, culture, value)
@@ -1284,7 +1286,8 @@ Namespace Telsano.PrintPreview
                 If destinationType Is GetType(String) Then
                     Dim pps As AwPaperSizeF = CType(value, AwPaperSizeF)
                     ' This form is the one ConvertFrom reads back.
-                    Return pps.Width.ToString() + ", " + pps.Height.ToString()
+                    If culture Is Nothing Then culture = CultureInfo.CurrentCulture
+                    Return pps.Width.ToString(culture) + culture.TextInfo.ListSeparator + " " + pps.Height.ToString(culture)
                 End If
                 Return MyBase.ConvertTo(context, culture, value, destinationType)
             End Function
