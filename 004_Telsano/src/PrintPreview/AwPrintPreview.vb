@@ -487,11 +487,11 @@ Namespace PrintPreview
 				setPrinterPaperKind()
 
 				' Any exception from the print job, including one from the host's handler, is
-				' swallowed, and the preview is restored as usual.
+				' shown, and the preview is restored as usual.
 				Try
 					printDocument.Print()
-				Catch
-					' ignore this exception
+				Catch ex As Exception
+					MessageBox.Show(ex.Message, "Print", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 				End Try
 
                 _currentPageNum = temp_currentPageNum
@@ -647,6 +647,7 @@ Namespace PrintPreview
 
 			Dim g As Graphics = picturePage.CreateGraphics()
 			g.Clear(picturePage.BackColor)
+			g.Dispose()
 
 			Dim w As Single
 			Dim h As Single
@@ -673,6 +674,7 @@ Namespace PrintPreview
 
 			picturePage.Visible = True
 			panelBase.Controls.Remove(lbl)
+			lbl.Dispose()
 		End Sub
 		''' <summary>
 		''' Picks the printer paper whose size is within 1% of the chosen kind. Sizes are in
@@ -1015,6 +1017,7 @@ Namespace PrintPreview
             Dim transMatrix As New Drawing2D.Matrix()
             transMatrix.Scale(_previewScale, _previewScale)
             e.Graphics.MultiplyTransform(transMatrix, Drawing2D.MatrixOrder.Append)
+            transMatrix.Dispose()
 
 			' Exceptions from the host's handler are ignored during preview. The preview passes
 			' False where printing passes True.
@@ -1072,9 +1075,10 @@ Namespace PrintPreview
             transMatrix.Translate(-printerData.OffsetX, -printerData.OffsetY)
             transMatrix.Scale(1.0F, 1.0F)
             e.Graphics.MultiplyTransform(transMatrix, Drawing2D.MatrixOrder.Append)
+            transMatrix.Dispose()
 
             ' An exception from the host is not caught here. It leaves printDocument.Print and is
-            ' swallowed in Print.
+            ' shown by Print.
             RaiseEvent CurrentPageChanged(Me, New AwGraphicsEventArgs(e.Graphics, True, _currentPageNum))
 
             If _collate Then

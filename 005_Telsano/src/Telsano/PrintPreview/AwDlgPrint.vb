@@ -244,11 +244,12 @@ Public Class AwDlgPrint
 
         Try
             ' Setting SelectedIndex raises SelectedIndexChanged, which fills the info labels. If
-            ' the saved value does not parse or is out of range, as with no printers, the
-            ' exception is swallowed and nothing is selected.
+            ' the saved value does not parse or is out of range, the exception is swallowed.
             comboPrinterName.SelectedIndex = Int32.Parse(_ini.GetValue(Application.ProductName, "PrinterId", defaultPrinterId.ToString))
         Catch
         End Try
+        ' A saved value that selects nothing falls back to the default printer, if there is one.
+        If comboPrinterName.SelectedIndex < 0 AndAlso defaultPrinterId < comboPrinterName.Items.Count Then comboPrinterName.SelectedIndex = defaultPrinterId
     End Sub
 
     Private Sub AwDlgPrint_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing

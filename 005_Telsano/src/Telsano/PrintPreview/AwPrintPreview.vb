@@ -348,11 +348,11 @@ Namespace Telsano.PrintPreview
 
                 setPrinterPaperKind()
 
-                ' Print errors are swallowed so that the page number and cursor are always
-                ' restored.
+                ' Print errors are shown, and the page number and cursor are always restored.
                 Try
                     Me.printDocument.Print()
-                Catch
+                Catch ex As Exception
+                    System.Windows.Forms.MessageBox.Show(ex.Message, "Print", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 End Try
                 Me._currentPageNum = currentPageNum
                 Me.PageRefresh()
@@ -495,6 +495,7 @@ Namespace Telsano.PrintPreview
             ' Clear image.
             Dim gr As Graphics = Me.picturePage.CreateGraphics()
             gr.Clear(picturePage.BackColor)
+            gr.Dispose()
 
             Dim laywidth As Single
             Dim layheight As Single
@@ -522,6 +523,7 @@ Namespace Telsano.PrintPreview
             picturePage.Refresh()
             picturePage.Visible = True
             panelBase.Controls.Remove(dmy)
+            dmy.Dispose()
         End Sub
 
         Private Sub setPrinterPaperKind()
@@ -844,6 +846,7 @@ Namespace Telsano.PrintPreview
             Dim tran_dpi As Matrix = New Matrix()
             tran_dpi.Scale(Me._previewScale, Me._previewScale)
             e.Graphics.MultiplyTransform(tran_dpi, MatrixOrder.Append)
+            tran_dpi.Dispose()
 
             ' Exceptions from the host's handler are swallowed during preview so that a drawing
             ' error does not break painting.
@@ -897,6 +900,7 @@ Namespace Telsano.PrintPreview
             tran_origin.Translate(CSng(-printerInfo.OffsetX), CSng(-printerInfo.OffsetY))
             tran_origin.Scale(1, 1)
             e.Graphics.MultiplyTransform(tran_origin, MatrixOrder.Append)
+            tran_origin.Dispose()
 
             ' Unlike the preview paint, this call has no Catch of its own, so an exception from a
             ' handler leaves PrintPage and reaches printDocument.Print in Print.
