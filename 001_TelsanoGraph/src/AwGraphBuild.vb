@@ -1137,6 +1137,7 @@ Partial Public Class AwGraphBuild
                      valueLabelFontBrush, _
                      New RectangleF(x, y, marginLeft - printValueLabelGap, height), _
                      _formatMiddleRight)
+        valueLabelFontBrush.Dispose()
 
     End Sub
 
@@ -1191,6 +1192,7 @@ Partial Public Class AwGraphBuild
                      itemLabelFontBrush, _
                      New RectangleF(x, y, width, height), _
                      _formatCenter)
+        itemLabelFontBrush.Dispose()
 
     End Sub
 
@@ -1272,13 +1274,15 @@ Partial Public Class AwGraphBuild
                         _valuesEnabled(pageFirstItemIndex + i - 1, j) AndAlso _
                         _valuesEnabled(pageFirstItemIndex + i, j)) Then
                         If (0 < printSeriesLineWidth) Then
-                            If (_crossBorder) Then '1.1.7483
-                                g.DrawLine(New Pen(printSeriesColor(j), printSeriesLineWidth), pt(i - 1, j), pt(i, j))
-                            Else
-                                If (i < loopLimit) Then
-                                    g.DrawLine(New Pen(printSeriesColor(j), printSeriesLineWidth), pt(i - 1, j), pt(i, j))
+                            Using seriesPen As New Pen(printSeriesColor(j), printSeriesLineWidth)
+                                If (_crossBorder) Then '1.1.7483
+                                    g.DrawLine(seriesPen, pt(i - 1, j), pt(i, j))
+                                Else
+                                    If (i < loopLimit) Then
+                                        g.DrawLine(seriesPen, pt(i - 1, j), pt(i, j))
+                                    End If
                                 End If
-                            End If
+                            End Using
                         End If
                     End If
 
@@ -1290,6 +1294,7 @@ Partial Public Class AwGraphBuild
                                                pt(i, j).X - printMarkerSize.Width * 0.5!, _
                                                pt(i, j).Y - printMarkerSize.Height * 0.5!, _
                                                printMarkerSize.Width, printMarkerSize.Height)
+                            pointFillBrush.Dispose()
                         End If
 
                     End If

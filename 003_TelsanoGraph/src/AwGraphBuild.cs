@@ -1556,6 +1556,7 @@ namespace Telsano.Graph
 			//出力
 			g.DrawString(targetValue.ToString(), valueLabelFont, valueLabelBrush,
 				new RectangleF(printPlotAreaMarginLeft, yP, plotAreaMarginLeft - valueLabelGap, valueLabelFontHeight), this._formatMiddleRight);
+			valueLabelBrush.Dispose();
 		}
 		//☆≪NET≫：項目ラベル描画
 		private void drawLabels_ItemLabel(Graphics g, int pageFirstItemIndex, int targetItemIndex)
@@ -1613,6 +1614,7 @@ namespace Telsano.Graph
 			//出力
 			g.DrawString(this._itemsText[targetItemIndex], itemLabelFont, itemLabelBrush,
 				new RectangleF(xP, yP, itemLabelWidth, itemLabelFontHeight), this._formatCenter);
+			itemLabelBrush.Dispose();
 		}
 		//☆≪NET≫：値描画
 		private void drawValues(Graphics g, int pageFirstItemIndex)
@@ -1705,13 +1707,16 @@ namespace Telsano.Graph
 								&& this._valuesEnabled[pageFirstItemIndex + itemIndex, seriesIndex]
 								&& 0.0f < seriesLineWidth)
 							{
-								if (this._crossBorder)
+								using (Pen seriesPen = new Pen(seriesCol[seriesIndex], seriesLineWidth))
 								{
-									g.DrawLine(new Pen(seriesCol[seriesIndex], seriesLineWidth), valuesDrawP[itemIndex - 1, seriesIndex], valuesDrawP[itemIndex, seriesIndex]);
-								}
-								else if (itemIndex < itemCount)
-								{
-									g.DrawLine(new Pen(seriesCol[seriesIndex], seriesLineWidth), valuesDrawP[itemIndex - 1, seriesIndex], valuesDrawP[itemIndex, seriesIndex]);
+									if (this._crossBorder)
+									{
+										g.DrawLine(seriesPen, valuesDrawP[itemIndex - 1, seriesIndex], valuesDrawP[itemIndex, seriesIndex]);
+									}
+									else if (itemIndex < itemCount)
+									{
+										g.DrawLine(seriesPen, valuesDrawP[itemIndex - 1, seriesIndex], valuesDrawP[itemIndex, seriesIndex]);
+									}
 								}
 							}
 						}
@@ -1723,6 +1728,7 @@ namespace Telsano.Graph
 						{
 							SolidBrush markerBrush = new SolidBrush(seriesCol[seriesIndex]);
 							g.FillRectangle(markerBrush, valuesDrawP[itemIndex, seriesIndex].X - markerSize.Width * 0.5f, valuesDrawP[itemIndex, seriesIndex].Y - markerSize.Height * 0.5f, markerSize.Width, markerSize.Height);
+							markerBrush.Dispose();
 						}
 					}
 				}

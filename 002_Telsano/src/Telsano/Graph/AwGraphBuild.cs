@@ -1480,6 +1480,7 @@ namespace Telsano.Graph
 				new RectangleF(graphPrintLocationY, drawY,
 				plotAreaMarginLeft - valueLabelGap,
 				labelHeight), _formatMiddleRight);
+			valueLabelBrush.Dispose();
 		}
 
 		private void drawLabels_ItemLabel(Graphics g, int pageFirstItemIndex,
@@ -1528,6 +1529,7 @@ namespace Telsano.Graph
 			g.DrawString(_itemsText[targetItemIndex], itemLabelFont,
 				itemLabelBrush, new RectangleF(drawX, drawY,
 				labelWidth, labelHeight), _formatCenter);
+			itemLabelBrush.Dispose();
 		}
 
 		private void drawValues(Graphics g, int pageFirstItemIndex)
@@ -1625,19 +1627,22 @@ namespace Telsano.Graph
 						{
 							// When CrossBorder is off, i is always below itemNum inside this loop,
 							// so both branches draw the same line.
-							if(_crossBorder)
+							using(Pen seriesPen = new Pen(seriesColor[j], seriesLineWidth))
 							{
-								g.DrawLine(
-									new Pen(seriesColor[j], seriesLineWidth),
-									drawPointFs[i - 1,j], drawPointFs[i,j]);
-							}
-							else
-							{
-								if(i < itemNum)
+								if(_crossBorder)
 								{
 									g.DrawLine(
-										new Pen(seriesColor[j], seriesLineWidth),
+										seriesPen,
 										drawPointFs[i - 1,j], drawPointFs[i,j]);
+								}
+								else
+								{
+									if(i < itemNum)
+									{
+										g.DrawLine(
+											seriesPen,
+											drawPointFs[i - 1,j], drawPointFs[i,j]);
+									}
 								}
 							}
 						}
@@ -1654,6 +1659,7 @@ namespace Telsano.Graph
 								drawPointFs[i,j].X - markerSize.Width * 0.5f,
 								drawPointFs[i,j].Y - markerSize.Height * 0.5f,
 								markerSize.Width, markerSize.Height);
+							seriesBrush.Dispose();
 						}
 					}
 				}

@@ -1334,6 +1334,7 @@ Public Class AwGraphBuild
         g.DrawString(targetValue.ToString, valueLabelFont, outSolidBrush, _
                      New RectangleF(graphPrintOffset_X, valueLabelOutPos_Y, plotAreaMarginLeft - valueLabelGap, valueLabelFontHeight), _
                      _formatMiddleRight)
+        outSolidBrush.Dispose()
     End Sub
     ''' <summary>
     ''' Draws one item label centred under its point, placed below the plot area by the label gap.
@@ -1387,6 +1388,7 @@ Public Class AwGraphBuild
         g.DrawString(_itemsText(targetItemIndex), itemLabelFont, outSolidBrush, _
                         New RectangleF(itemLabelOutPos_X, itemLabelOutPos_Y, itemLabelOutWidth, itemLabelFontHeight), _
                         _formatCenter)
+        outSolidBrush.Dispose()
 
     End Sub
     ''' <summary>
@@ -1479,11 +1481,13 @@ Public Class AwGraphBuild
                         If _valuesEnabled(pageFirstItemIndex + itemIndex - 1, seriesIndex) = True _
                         AndAlso _valuesEnabled(pageFirstItemIndex + itemIndex, seriesIndex) = True Then
                             If 0 < seriesLineWidth Then
-                                If _crossBorder = True Then
-                                    g.DrawLine(New Pen(seriesColor(seriesIndex), seriesLineWidth), plotDrawPos(itemIndex - 1, seriesIndex), plotDrawPos(itemIndex, seriesIndex))
-                                ElseIf itemIndex < itemCount Then
-                                    g.DrawLine(New Pen(seriesColor(seriesIndex), seriesLineWidth), plotDrawPos(itemIndex - 1, seriesIndex), plotDrawPos(itemIndex, seriesIndex))
-                                End If
+                                Using seriesPen As New Pen(seriesColor(seriesIndex), seriesLineWidth)
+                                    If _crossBorder = True Then
+                                        g.DrawLine(seriesPen, plotDrawPos(itemIndex - 1, seriesIndex), plotDrawPos(itemIndex, seriesIndex))
+                                    ElseIf itemIndex < itemCount Then
+                                        g.DrawLine(seriesPen, plotDrawPos(itemIndex - 1, seriesIndex), plotDrawPos(itemIndex, seriesIndex))
+                                    End If
+                                End Using
                             End If
                         End If
                     End If
@@ -1496,6 +1500,7 @@ Public Class AwGraphBuild
                                             plotDrawPos(itemIndex, seriesIndex).X - markerSize.Width * 0.5F, _
                                             plotDrawPos(itemIndex, seriesIndex).Y - markerSize.Height * 0.5F, _
                                             markerSize.Width, markerSize.Height)
+                            tmpBrush.Dispose()
                         End If
                     End If
                 Next
