@@ -13,16 +13,16 @@ Public Class AwGraphBuildTests
         Return New AwGraphBuild(New PictureBox With {.Size = New Size(400, 300)})
     End Function
 
+    ''' <summary>Part 005 ("") and the parts in bin/ that hold a builder of their own.</summary>
+    Public Shared ReadOnly Parts As New TheoryData(Of String) From {"", "NetGraph_SE_VB2005_En.exe", "NetGraph_PE_CS2005_En.exe", "TelsanoGraph.dll"}
+
     Private Shared Function NewBuildOf(ByVal file As String) As Object
         Dim part As [Assembly] = If(file = "", GetType(AwGraphBuild).Assembly, [Assembly].LoadFrom(Path.Combine(Bin, file)))
         Return Activator.CreateInstance(part.GetType("Telsano.Graph.AwGraphBuild"), New PictureBox With {.Size = New Size(400, 300)})
     End Function
 
     <Theory>
-    <InlineData("")>
-    <InlineData("NetGraph_SE_VB2005_En.exe")>
-    <InlineData("NetGraph_PE_CS2005_En.exe")>
-    <InlineData("TelsanoGraph.dll")>
+    <MemberData(NameOf(Parts))>
     Public Sub AnIntervalChangeKeepsTheCurrentPageAndRoomForIt(ByVal file As String)
         Dim b As Object = NewBuildOf(file)
         b.PageBreakInterval = 10
@@ -42,10 +42,7 @@ Public Class AwGraphBuildTests
     End Sub
 
     <Theory>
-    <InlineData("")>
-    <InlineData("NetGraph_SE_VB2005_En.exe")>
-    <InlineData("NetGraph_PE_CS2005_En.exe")>
-    <InlineData("TelsanoGraph.dll")>
+    <MemberData(NameOf(Parts))>
     Public Sub PrintingSizesThePlotAreaAndLabelsByTheSettingsInUseAndAPanelMayBeEmpty(ByVal file As String)
         Dim b As Object = NewBuildOf(file)
         b.PrintSettings.PlotAreaMarginLeft = 20.0F

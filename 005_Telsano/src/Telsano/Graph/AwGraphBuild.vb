@@ -913,8 +913,8 @@ Public Class AwGraphBuild
     ''' <summary>
     ''' Prints one page over the whole paper. The plot size comes from the margins that place it:
     ''' PrintSettings' when UsePrintSettings is True, else the synced ones. Example: paper 800 wide
-    ''' with margins of 15 and 6 gives 779. The drawing helpers read
-    ''' the fields set here, so they must be set before drawGraph.
+    ''' with margins of 15 and 6 gives 779. The drawing helpers read the fields set here, so they
+    ''' must be set before drawGraph.
     ''' </summary>
     Public Overloads Sub PrintGraph(ByVal g As System.Drawing.Graphics, ByVal pageIndex As Integer)
         _graphPrintLocation = New PointF(0, 0)
