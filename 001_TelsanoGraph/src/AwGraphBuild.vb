@@ -1012,7 +1012,7 @@ Partial Public Class AwGraphBuild
             ' Scale lines are stepped outward from the base line in both directions, so one
             ' always passes through BaseValue. Lines outside the max/min edges are skipped.
             Dim valueScaleLineTop As Single = baseLineTop.Y - interval
-            g.DrawLine(New Pen(printValueScaleLineColor, printValueScaleLineWidth), New PointF(baseLineTop.X, baseLineTop.Y), New PointF(baseLineTop.X + plotAreaWidth, baseLineTop.Y))
+            g.DrawLine(New Pen(printValueScaleLineColor, printValueScaleLineWidth), baseLineTop, New PointF(baseLineTop.X + plotAreaWidth, baseLineTop.Y))
             Do While (topLineTop.Y < valueScaleLineTop)
                 If (valueScaleLineTop < bottomLineTop.Y) Then
                     g.DrawLine(New Pen(printValueScaleLineColor, printValueScaleLineWidth), New PointF(baseLineTop.X, valueScaleLineTop), New PointF(baseLineTop.X + plotAreaWidth, valueScaleLineTop))
@@ -1048,7 +1048,7 @@ Partial Public Class AwGraphBuild
         If (0 < printValueBaseLineWidth) Then
             ' The base line is drawn after the scale lines so it stays visible where they
             ' coincide. The border is drawn last, on top of both.
-            g.DrawLine(New Pen(printValueBaseLineColor, printValueBaseLineWidth), New PointF(baseLineTop.X, baseLineTop.Y), New PointF(baseLineTop.X + plotAreaWidth, baseLineTop.Y))
+            g.DrawLine(New Pen(printValueBaseLineColor, printValueBaseLineWidth), baseLineTop, New PointF(baseLineTop.X + plotAreaWidth, baseLineTop.Y))
         End If
 
         'プロット領域の枠線
@@ -1128,7 +1128,6 @@ Partial Public Class AwGraphBuild
         Dim valueLabelFontBrush As New SolidBrush(printValueLabelColor)
 
         'Get value label y position
-        Dim zeroValue As PointF = Me.getValueDrawPointF(g, 0, _baseValue, False)
         Dim height As Single = _valueLabelFontHeight
         Dim y As Single = Me.getValueDrawPointF(g, 0, targetValue, False).Y
         y -= height * 0.5!
@@ -1177,11 +1176,10 @@ Partial Public Class AwGraphBuild
         Dim itemLabelFontBrush As New SolidBrush(printItemLabelColor)
 
         'Get item label y position
-        Dim zeroValue As PointF = Me.getValueDrawPointF(g, 0, _baseValue, False)
         height = _itemLabelFontHeight
         ' Label box width is the span of ItemLabelInterval slots plus 10%, centred on the
         ' item. Example: plot 500, interval 10, label interval 2 gives 50*2*1.1 = 110.
-        width = CSng(plotAreaWidth) / CSng(_pageBreakInterval)
+        width = plotAreaWidth / _pageBreakInterval
         width = width * _itemLabelInterval * 1.1!
         x = Me.getValueDrawPointF(g, targetItemIndex - pageFirstItemIndex, 0, True).X
         x -= width / 2!

@@ -76,7 +76,7 @@ Public Partial Class FormMain
 			End If
 
 			' The three values and the time label are written first, and the display is refreshed
-			' once at 916.
+			' once.
 			AwGraph1.SetValue(_entryItemIndex, 0, _currentItemValue1, False)
 			AwGraph1.SetValue(_entryItemIndex, 1, _currentItemValue2, False)
 			AwGraph1.SetValue(_entryItemIndex, 2, _currentItemValue3, False)
@@ -224,7 +224,6 @@ Public Partial Class FormMain
 		ini.WriteValue(Me.Name, "radioCrossBorderTrue", radioCrossBorderTrue.Checked.ToString)
 		ini.WriteValue(Me.Name, "radioCrossBorderFalse", radioCrossBorderFalse.Checked.ToString)
 		ini.WriteValue(Me.Name, "radioColor1", radioColor1.Checked.ToString)
-		ini.WriteValue(Me.Name, "radioColor2", radioColor2.Checked.ToString)
 		ini.WriteValue(Me.Name, "radioColor2", radioColor2.Checked.ToString)
 		ini.WriteValue(Me.Name, "radioValueRange1", radioValueRange1.Checked.ToString)
 		ini.WriteValue(Me.Name, "radioValueRange2", radioValueRange2.Checked.ToString)
