@@ -480,7 +480,6 @@ namespace NetGraph
 			iniFile.WriteValue(this.Name, "radioCrossBorderFalse",     radioCrossBorderFalse.Checked.ToString());
 			iniFile.WriteValue(this.Name, "radioColor1",               radioColor1.Checked.ToString());
 			iniFile.WriteValue(this.Name, "radioColor2",               radioColor2.Checked.ToString());
-			iniFile.WriteValue(this.Name, "radioColor2",               radioColor2.Checked.ToString());
 			iniFile.WriteValue(this.Name, "radioValueRange1",          radioValueRange1.Checked.ToString());
 			iniFile.WriteValue(this.Name, "radioValueRange2",          radioValueRange2.Checked.ToString());
 			iniFile.WriteValue(this.Name, "radioItemRange1",           radioItemRange1.Checked.ToString());

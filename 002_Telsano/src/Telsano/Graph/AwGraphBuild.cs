@@ -10,21 +10,21 @@ namespace Telsano.Graph
 
 		private const int DATA_ARRAY_LEN_DEFAULT = 1024 * 10;
 
-		private const float PRINT_RATE_PLOT_AREA_MARGIN = (float) 0.3;
-		private const float PRINT_RATE_LABEL_GAP = (float) 0.3;
-		private const float PRINT_RATE_LINE_WIDTH = (float) 0.2;
+		private const float PRINT_RATE_PLOT_AREA_MARGIN = 0.3f;
+		private const float PRINT_RATE_LABEL_GAP = 0.3f;
+		private const float PRINT_RATE_LINE_WIDTH = 0.2f;
 		#endregion
 
 		#region private fields
 
-		private float _baseValue = (float) 0.0;
+		private float _baseValue = 0.0f;
 		private bool _crossBorder = true;
-		private float _maxValue = (float) 100.0;
-		private float _minValue = (float) -100.0;
+		private float _maxValue = 100.0f;
+		private float _minValue = -100.0f;
 
 		private int _pageBreakInterval = 100;
-		private float _valueScaleLineInterval = (float) 20.0;
-		private float _valueLabelInterval = (float) 20.0;
+		private float _valueScaleLineInterval = 20.0f;
+		private float _valueLabelInterval = 20.0f;
 		private int _itemScaleLineInterval = 10;
 		private int _itemLabelInterval = 10;
 
@@ -311,7 +311,7 @@ namespace Telsano.Graph
 					// The sync print settings follow the screen values scaled by the PRINT_RATE
 					// constants. They are used when UsePrintSettings is false.
 					_printSettings_sync.PlotAreaMarginLeft = 
-						(float)_plotAreaMarginLeft * PRINT_RATE_PLOT_AREA_MARGIN;
+						_plotAreaMarginLeft * PRINT_RATE_PLOT_AREA_MARGIN;
 					this.displayPanelInitialize();
 					this.drawGraphDisplayPanel();
 				}
@@ -328,7 +328,7 @@ namespace Telsano.Graph
 				{
 					_plotAreaMarginRight = value;
 					_printSettings_sync.PlotAreaMarginRight = 
-						(float)_plotAreaMarginRight * PRINT_RATE_PLOT_AREA_MARGIN;
+						_plotAreaMarginRight * PRINT_RATE_PLOT_AREA_MARGIN;
 					this.displayPanelInitialize();
 					this.drawGraphDisplayPanel();
 				}
@@ -345,7 +345,7 @@ namespace Telsano.Graph
 				{
 					_plotAreaMarginTop = value;
 					_printSettings_sync.PlotAreaMarginTop = 
-						(float)_plotAreaMarginTop * PRINT_RATE_PLOT_AREA_MARGIN;
+						_plotAreaMarginTop * PRINT_RATE_PLOT_AREA_MARGIN;
 					this.displayPanelInitialize();
 					this.drawGraphDisplayPanel();
 				}
@@ -362,7 +362,7 @@ namespace Telsano.Graph
 				{
 					_plotAreaMarginBottom = value;
 					_printSettings_sync.PlotAreaMarginBottom = 
-						(float)_plotAreaMarginBottom * PRINT_RATE_PLOT_AREA_MARGIN;
+						_plotAreaMarginBottom * PRINT_RATE_PLOT_AREA_MARGIN;
 					this.displayPanelInitialize();
 					this.drawGraphDisplayPanel();
 				}
@@ -378,7 +378,7 @@ namespace Telsano.Graph
 				{
 					_valueLabelGap = value;
 					_printSettings_sync.ValueLabelGap = 
-						(float)_valueLabelGap * PRINT_RATE_LABEL_GAP;
+						_valueLabelGap * PRINT_RATE_LABEL_GAP;
 					this.drawGraphDisplayPanel();
 				}
 			}
@@ -393,7 +393,7 @@ namespace Telsano.Graph
 				{
 					_itemLabelGap = value;
 					_printSettings_sync.ItemLabelGap = 
-						(float)_itemLabelGap * PRINT_RATE_LABEL_GAP;
+						_itemLabelGap * PRINT_RATE_LABEL_GAP;
 					this.drawGraphDisplayPanel();
 				}
 			}
@@ -408,7 +408,7 @@ namespace Telsano.Graph
 				{
 					_plotAreaBorderLineWidth = value;
 					_printSettings_sync.PlotAreaBorderLineWidth = 
-						(float)_plotAreaBorderLineWidth * PRINT_RATE_LINE_WIDTH;
+						_plotAreaBorderLineWidth * PRINT_RATE_LINE_WIDTH;
 					this.drawGraphDisplayPanel();
 				}
 			}
@@ -423,7 +423,7 @@ namespace Telsano.Graph
 				{
 					_valueBaseLineWidth = value;
 					_printSettings_sync.ValueBaseLineWidth = 
-						(float)_valueBaseLineWidth * PRINT_RATE_LINE_WIDTH;
+						_valueBaseLineWidth * PRINT_RATE_LINE_WIDTH;
 					this.drawGraphDisplayPanel();
 				}
 			}
@@ -438,7 +438,7 @@ namespace Telsano.Graph
 				{
 					_valueScaleLineWidth = value;
 					_printSettings_sync.ValueScaleLineWidth = 
-						(float)_valueScaleLineWidth * PRINT_RATE_LINE_WIDTH;
+						_valueScaleLineWidth * PRINT_RATE_LINE_WIDTH;
 					this.drawGraphDisplayPanel();
 				}
 			}
@@ -453,7 +453,7 @@ namespace Telsano.Graph
 				{
 					_itemScaleLineWidth = value;
 					_printSettings_sync.ItemScaleLineWidth = 
-						(float)_itemScaleLineWidth * PRINT_RATE_LINE_WIDTH;
+						_itemScaleLineWidth * PRINT_RATE_LINE_WIDTH;
 					this.drawGraphDisplayPanel();
 				}
 			}
@@ -469,7 +469,7 @@ namespace Telsano.Graph
 					_seriesLineWidth = value;
 					// The print line width is 0.2 of the screen width, e.g. 1 px -> 0.2.
 					_printSettings_sync.SeriesLineWidth = 
-						(float)_seriesLineWidth * PRINT_RATE_LINE_WIDTH;
+						_seriesLineWidth * PRINT_RATE_LINE_WIDTH;
 					this.drawGraphDisplayPanel();
 				}
 			}
@@ -1444,16 +1444,14 @@ namespace Telsano.Graph
 
 		private void drawLabels_ValueLabel(Graphics g, float targetValue)
 		{
-			float graphPrintLocationY = 0f;
+			float graphPrintLocationX = 0f;
 			float plotAreaMarginLeft = _plotAreaMarginLeft;
 			float valueLabelGap = _valueLabelGap;
 			Font valueLabelFont = _valueLabelFont;
 			Color valueLabelColor = _valueLabelColor;
 			if(! g.Equals(_graphicsDisplayPanel))
 			{
-				// The print offset used as the left edge is the location's X, despite the variable
-				// name.
-				graphPrintLocationY = _graphPrintLocation.X;
+				graphPrintLocationX = _graphPrintLocation.X;
 				if(_usePrintSettings)
 				{
 					plotAreaMarginLeft = _printSettings.PlotAreaMarginLeft;
@@ -1477,7 +1475,7 @@ namespace Telsano.Graph
 
 			g.DrawString(targetValue.ToString(), valueLabelFont,
 				valueLabelBrush,
-				new RectangleF(graphPrintLocationY, drawY,
+				new RectangleF(graphPrintLocationX, drawY,
 				plotAreaMarginLeft - valueLabelGap,
 				labelHeight), _formatMiddleRight);
 			valueLabelBrush.Dispose();
@@ -1487,8 +1485,8 @@ namespace Telsano.Graph
 			int targetItemIndex)
 		{
 			float graphPrintLocationY = 0f;
-			float plotAreaWidth_p = _plotAreaWidth;
-			float plotAreaHeight_p = _plotAreaHeight;
+			float plotAreaWidth = _plotAreaWidth;
+			float plotAreaHeight = _plotAreaHeight;
 			float plotAreaMarginTop = _plotAreaMarginTop;
 			float itemLabelGap = _itemLabelGap;
 			Font itemLabelFont = _itemLabelFont;
@@ -1496,8 +1494,8 @@ namespace Telsano.Graph
 			if(! g.Equals(_graphicsDisplayPanel))
 			{
 				graphPrintLocationY = _graphPrintLocation.Y;
-				plotAreaWidth_p = _plotAreaWidth_p;
-				plotAreaHeight_p = _plotAreaHeight_p;
+				plotAreaWidth = _plotAreaWidth_p;
+				plotAreaHeight = _plotAreaHeight_p;
 				if(_usePrintSettings)
 				{
 					plotAreaMarginTop = _printSettings.PlotAreaMarginTop;
@@ -1517,14 +1515,14 @@ namespace Telsano.Graph
 			// The label box is as wide as ItemLabelInterval items, widened by 10%, and centred on
 			// the item. For example, a 500 px width with interval 100 and label interval 10 gives
 			// 55 px.
-			float labelWidth = (float)plotAreaWidth_p / _pageBreakInterval;
+			float labelWidth = plotAreaWidth / _pageBreakInterval;
 			labelWidth *= _itemLabelInterval;
 			labelWidth *= 1.1f;
 			float drawX = this.getValueDrawPointF(g,
 				targetItemIndex - pageFirstItemIndex, 0f, true).X;
 			drawX -= labelWidth / 2;
 			float drawY = graphPrintLocationY + plotAreaMarginTop
-				+ plotAreaHeight_p + itemLabelGap;
+				+ plotAreaHeight + itemLabelGap;
 
 			g.DrawString(_itemsText[targetItemIndex], itemLabelFont,
 				itemLabelBrush, new RectangleF(drawX, drawY,
@@ -1536,8 +1534,8 @@ namespace Telsano.Graph
 		{
 			float graphPrintLocationX = 0f;
 			float graphPrintLocationY = 0f;
-			float plotAreaWidth_p = _plotAreaWidth;
-			float plotAreaHeight_p = _plotAreaHeight;
+			float plotAreaWidth = _plotAreaWidth;
+			float plotAreaHeight = _plotAreaHeight;
 			float plotAreaMarginLeft = _plotAreaMarginLeft;
 			float plotAreaMarginTop = _plotAreaMarginTop;
 			float plotAreaBorderLineWidth = _plotAreaBorderLineWidth;
@@ -1548,8 +1546,8 @@ namespace Telsano.Graph
 			{
 				graphPrintLocationX = _graphPrintLocation.X;
 				graphPrintLocationY = _graphPrintLocation.Y;
-				plotAreaWidth_p = _plotAreaWidth_p;
-				plotAreaHeight_p = _plotAreaHeight_p;
+				plotAreaWidth = _plotAreaWidth_p;
+				plotAreaHeight = _plotAreaHeight_p;
 				if(_usePrintSettings)
 				{
 					plotAreaMarginLeft = _printSettings.PlotAreaMarginLeft;
@@ -1578,8 +1576,8 @@ namespace Telsano.Graph
 					+ (plotAreaMarginLeft - plotAreaBorderLineWidth),
 				graphPrintLocationY
 					+ (plotAreaMarginTop - plotAreaBorderLineWidth),
-				plotAreaWidth_p + plotAreaBorderLineWidth * 2f,
-				plotAreaHeight_p + plotAreaBorderLineWidth * 2f));
+				plotAreaWidth + plotAreaBorderLineWidth * 2f,
+				plotAreaHeight + plotAreaBorderLineWidth * 2f));
 
 			// itemNum is how many items of this page actually hold data. It is zero or negative
 			// when the page starts past LastItemIndex.
