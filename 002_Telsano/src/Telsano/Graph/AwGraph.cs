@@ -136,7 +136,7 @@ namespace Telsano.Graph {
 		}
 
 		/// <summary> 項目目盛り線の間隔 </summary>
-		[DefaultValue((int)10)]
+		[DefaultValue(10)]
 		[Category("Graph")]
 		[Description("Value that indicates the interval of the item scale lines.")]
 		public int ItemScaleLineInterval {
@@ -145,7 +145,7 @@ namespace Telsano.Graph {
 		}
 
 		/// <summary> 項目ラベルの間隔 </summary>
-		[DefaultValue((int)10)]
+		[DefaultValue(10)]
 		[Category("Graph")]
 		[Description("Value that indicates the interval of the item labels.")]
 		public int ItemLabelInterval {
