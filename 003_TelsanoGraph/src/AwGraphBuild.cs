@@ -65,7 +65,7 @@ namespace Telsano.Graph
 		private int _currentPageFirstItemIndex = 0;
 		private float[,] _values;
 		private bool[,] _valuesEnabled;
-		private string[] _itemsText = new string[10240];
+		private string[] _itemsText = new string[DATA_ARRAY_LEN_DEFAULT];
 
 		private Bitmap _bmpDisplayPanel;
 		private Graphics _graphicsDisplayPanel;
@@ -1326,11 +1326,11 @@ namespace Telsano.Graph
 		{
 			float plotAreaWidth = this._plotAreaWidth;
 			float plotAreaHeight = this._plotAreaHeight;
-			float barderLw = this._plotAreaBorderLineWidth;
+			float borderLineWidth = this._plotAreaBorderLineWidth;
 			float baseLw = this._valueBaseLineWidth;
 			float valueLw = this._valueScaleLineWidth;
 			float itemLw = this._itemScaleLineWidth;
-			Color barderCol = this._plotAreaBorderLineColor;
+			Color borderLineColor = this._plotAreaBorderLineColor;
 			Color baseCol = this._valueBaseLineColor;
 			Color valueCol = this._valueScaleLineColor;
 			Color itemCol = this._itemScaleLineColor;
@@ -1342,18 +1342,18 @@ namespace Telsano.Graph
 
 				if (this._usePrintSettings == true)
 				{
-					barderLw = this._printSettings.PlotAreaBorderLineWidth;
+					borderLineWidth = this._printSettings.PlotAreaBorderLineWidth;
 					baseLw = this._printSettings.ValueBaseLineWidth;
 					valueLw = this._printSettings.ValueScaleLineWidth;
 					itemLw = this._printSettings.ItemScaleLineWidth;
-					barderCol = this._printSettings.PlotAreaBorderLineColor;
+					borderLineColor = this._printSettings.PlotAreaBorderLineColor;
 					baseCol = this._printSettings.ValueBaseLineColor;
 					valueCol = this._printSettings.ValueScaleLineColor;
 					itemCol = this._printSettings.ItemScaleLineColor;
 				}
 				else
 				{
-					barderLw = this._printSettings_sync.PlotAreaBorderLineWidth;
+					borderLineWidth = this._printSettings_sync.PlotAreaBorderLineWidth;
 					baseLw = this._printSettings_sync.ValueBaseLineWidth;
 					valueLw = this._printSettings_sync.ValueScaleLineWidth;
 					itemLw = this._printSettings_sync.ItemScaleLineWidth;
@@ -1362,9 +1362,9 @@ namespace Telsano.Graph
 
 			// Three reference points: left edge at the base value, right edge at MaxValue (top),
 			// and left edge at MinValue (bottom); all scale lines are placed relative to these.
-			PointF destPlotAreaP = this.getValueDrawPointF(g, 0, this._baseValue, false);
-			PointF srcPlotAreadP = this.getValueDrawPointF(g, this._pageBreakInterval, this._maxValue, false);
-			PointF tmpPlotAreaP = this.getValueDrawPointF(g, 0, this._minValue, false);
+			PointF baseLineTop = this.getValueDrawPointF(g, 0, this._baseValue, false);
+			PointF topLineTop = this.getValueDrawPointF(g, this._pageBreakInterval, this._maxValue, false);
+			PointF bottomLineTop = this.getValueDrawPointF(g, 0, this._minValue, false);
 			
 
 			//目盛線：値 描画
@@ -1376,35 +1376,35 @@ namespace Telsano.Graph
 
 				// Scale lines are stepped outward from the base value in both directions so a line
 				// always falls on the base value, not on MinValue.
-				float shiftScaleYP = destPlotAreaP.Y - destScaleYP;
+				float shiftScaleYP = baseLineTop.Y - destScaleYP;
 				g.DrawLine(new Pen(valueCol, valueLw),
-					new PointF(destPlotAreaP.X, destPlotAreaP.Y),
-					new PointF(destPlotAreaP.X + plotAreaWidth, destPlotAreaP.Y));
+					baseLineTop,
+					new PointF(baseLineTop.X + plotAreaWidth, baseLineTop.Y));
 
 				//Y：[+ve]方向への描画
-				while (srcPlotAreadP.Y < shiftScaleYP)
+				while (topLineTop.Y < shiftScaleYP)
 				{
 					// Lines are drawn only strictly inside the frame, so a step that lands on the
 					// top or bottom edge is left to the border.
-					if (shiftScaleYP < tmpPlotAreaP.Y)
+					if (shiftScaleYP < bottomLineTop.Y)
 					{
 						g.DrawLine(new Pen(valueCol, valueLw),
-							new PointF(destPlotAreaP.X, shiftScaleYP),
-							new PointF(destPlotAreaP.X + plotAreaWidth, shiftScaleYP));
+							new PointF(baseLineTop.X, shiftScaleYP),
+							new PointF(baseLineTop.X + plotAreaWidth, shiftScaleYP));
 					}
 
 					shiftScaleYP -= destScaleYP;
 				}
 
 				//Y：[-ve]方向への描画
-				shiftScaleYP = destPlotAreaP.Y + destScaleYP;
-				while (shiftScaleYP < tmpPlotAreaP.Y)
+				shiftScaleYP = baseLineTop.Y + destScaleYP;
+				while (shiftScaleYP < bottomLineTop.Y)
 				{
-					if (srcPlotAreadP.Y < shiftScaleYP)
+					if (topLineTop.Y < shiftScaleYP)
 					{
 						g.DrawLine(new Pen(valueCol, valueLw),
-							new PointF(destPlotAreaP.X, shiftScaleYP),
-							new PointF(destPlotAreaP.X + plotAreaWidth, shiftScaleYP));
+							new PointF(baseLineTop.X, shiftScaleYP),
+							new PointF(baseLineTop.X + plotAreaWidth, shiftScaleYP));
 					}
 
 					shiftScaleYP += destScaleYP;
@@ -1416,15 +1416,15 @@ namespace Telsano.Graph
 			{
 				// Item scale lines start one interval right of the left edge and stop before the
 				// right edge, leaving the edges to the border.
-				float destScaleXP = this.getValueDrawPointF(g, this._itemScaleLineInterval, 0.0f, false).X - destPlotAreaP.X;
+				float destScaleXP = this.getValueDrawPointF(g, this._itemScaleLineInterval, 0.0f, false).X - baseLineTop.X;
 
 				//X：[+ve]方向への描画
-				float shiftScaleXP = destPlotAreaP.X + destScaleXP;
-				while (shiftScaleXP < srcPlotAreadP.X)
+				float shiftScaleXP = baseLineTop.X + destScaleXP;
+				while (shiftScaleXP < topLineTop.X)
 				{
 					g.DrawLine(new Pen(itemCol, itemLw),
-						new PointF(shiftScaleXP, srcPlotAreadP.Y),
-						new PointF(shiftScaleXP, tmpPlotAreaP.Y));
+						new PointF(shiftScaleXP, topLineTop.Y),
+						new PointF(shiftScaleXP, bottomLineTop.Y));
 
 					shiftScaleXP += destScaleXP;
 				}
@@ -1434,16 +1434,16 @@ namespace Telsano.Graph
 			if (0.0f < baseLw)
 			{
 				g.DrawLine(new Pen(baseCol, baseLw),
-					new PointF(destPlotAreaP.X, destPlotAreaP.Y),
-					new PointF(destPlotAreaP.X + plotAreaWidth, destPlotAreaP.Y));
+					baseLineTop,
+					new PointF(baseLineTop.X + plotAreaWidth, baseLineTop.Y));
 			}
 
 			//枠線：描画
-			if (0.0f < barderLw)
+			if (0.0f < borderLineWidth)
 			{
 				//描画には、X,Yの小さい左上座標参照を与える
-				g.DrawRectangle(new Pen(barderCol, barderLw),
-					destPlotAreaP.X, srcPlotAreadP.Y, plotAreaWidth, plotAreaHeight);
+				g.DrawRectangle(new Pen(borderLineColor, borderLineWidth),
+					baseLineTop.X, topLineTop.Y, plotAreaWidth, plotAreaHeight);
 			}
 		}
 		//##############################################
@@ -1515,7 +1515,7 @@ namespace Telsano.Graph
 		{
 
 			//局所属性変数をグラフィック属性＋処理向け局所変数の参照を元に初期化
-			float printPlotAreaMarginLeft = 0.0f;
+			float printLeft = 0.0f;
 			float plotAreaMarginLeft = this._plotAreaMarginLeft;
 			float valueLabelGap = this._valueLabelGap;
 			Font valueLabelFont = this._valueLabelFont;
@@ -1524,7 +1524,7 @@ namespace Telsano.Graph
 			//局所属性変数チェック＋描画用の属性及び局所処理変数の再設定
 			if (g.Equals(this._graphicsDisplayPanel) == false)
 			{
-				printPlotAreaMarginLeft = this._graphPrintLocation.X;
+				printLeft = this._graphPrintLocation.X;
 
 				if (this._usePrintSettings == true)
 				{
@@ -1543,7 +1543,6 @@ namespace Telsano.Graph
 
 			//基本パーツの準備
 			SolidBrush valueLabelBrush = new SolidBrush(valueLabelCol);
-			PointF displayPlotAreaP = this.getValueDrawPointF(g, 0, this._baseValue, false);
 			// The label box is one font height tall and centred on the value's Y by the
 			// half-height shift below.
 			float valueLabelFontHeight = this._valueLabelFontHeight;
@@ -1555,7 +1554,7 @@ namespace Telsano.Graph
 			yP = yP - (valueLabelFontHeight * 0.5f);
 			//出力
 			g.DrawString(targetValue.ToString(), valueLabelFont, valueLabelBrush,
-				new RectangleF(printPlotAreaMarginLeft, yP, plotAreaMarginLeft - valueLabelGap, valueLabelFontHeight), this._formatMiddleRight);
+				new RectangleF(printLeft, yP, plotAreaMarginLeft - valueLabelGap, valueLabelFontHeight), this._formatMiddleRight);
 			valueLabelBrush.Dispose();
 		}
 		//☆≪NET≫：項目ラベル描画
@@ -1563,7 +1562,7 @@ namespace Telsano.Graph
 		{
 
 			//局所属性変数をグラフィック属性＋処理向け局所変数の参照を元に初期化
-			float printPlotAreaMarginTop = 0.0f;
+			float printTop = 0.0f;
 			float plotAreaWidth = this._plotAreaWidth;
 			float plotAreaHeight = this._plotAreaHeight;
 			float plotAreaMarginTop = this._plotAreaMarginTop;
@@ -1574,7 +1573,7 @@ namespace Telsano.Graph
 			//局所属性変数チェック＋描画用の属性及び局所処理変数の再設定
 			if (g.Equals(this._graphicsDisplayPanel) == false)
 			{
-				printPlotAreaMarginTop = this._graphPrintLocation.Y;
+				printTop = this._graphPrintLocation.Y;
 				plotAreaWidth = this._plotAreaWidth_p;
 				plotAreaHeight = this._plotAreaHeight_p;
 
@@ -1595,12 +1594,11 @@ namespace Telsano.Graph
 
 			//基本パーツの準備
 			SolidBrush itemLabelBrush = new SolidBrush(itemLabelCol);
-			PointF displayPlotAreaP = this.getValueDrawPointF(g, 0, this._baseValue, false);
 			float itemLabelFontHeight = this._itemLabelFontHeight;
 
 			// The label box is the slot width times the label interval, widened by 10 percent,
 			// e.g. width 400, interval 10 and every 2nd label give 88.
-			float itemLabelWidth = (float)plotAreaWidth / this._pageBreakInterval;	//1項目の横幅
+			float itemLabelWidth = plotAreaWidth / this._pageBreakInterval;	//1項目の横幅
 			itemLabelWidth = itemLabelWidth * this._itemLabelInterval * 1.1f;	//表示する項目間隔 × 1.1倍の横幅
 
 			//出力位置設定
@@ -1609,7 +1607,7 @@ namespace Telsano.Graph
 			xP = xP - (itemLabelWidth / 2);
 
 			//Y
-			float yP = printPlotAreaMarginTop + plotAreaMarginTop + plotAreaHeight + itemLabelGap;
+			float yP = printTop + plotAreaMarginTop + plotAreaHeight + itemLabelGap;
 
 			//出力
 			g.DrawString(this._itemsText[targetItemIndex], itemLabelFont, itemLabelBrush,
@@ -1620,22 +1618,22 @@ namespace Telsano.Graph
 		private void drawValues(Graphics g, int pageFirstItemIndex)
 		{
 			//局所属性変数をグラフィック属性＋処理向け局所変数の参照を元に初期化
-			float printPlotAreaMarginLeft = 0.0f;
-			float printPlotAreaMarginTop = 0.0f;
+			float printLeft = 0.0f;
+			float printTop = 0.0f;
 			float plotAreaWidth = this._plotAreaWidth;
 			float plotAreaHeight = this._plotAreaHeight;
 			float plotAreaMarginLeft = this._plotAreaMarginLeft;
 			float plotAreaMarginTop = this._plotAreaMarginTop;
-			float plotAreaBarderLw = this._plotAreaBorderLineWidth;
+			float plotAreaBorderLineWidth = this._plotAreaBorderLineWidth;
 			float seriesLineWidth = this._seriesLineWidth;
-			SizeF markerSize = (SizeF)this._markerSize;
+			SizeF markerSize = this._markerSize;
 			Color[] seriesCol = this._seriesColor;
 
 			//局所属性変数チェック＋描画用の属性及び局所処理変数の再設定
 			if (g.Equals(this._graphicsDisplayPanel) == false)
 			{
-				printPlotAreaMarginLeft = this._graphPrintLocation.X;
-				printPlotAreaMarginTop = this._graphPrintLocation.Y;
+				printLeft = this._graphPrintLocation.X;
+				printTop = this._graphPrintLocation.Y;
 				plotAreaWidth = this._plotAreaWidth_p;
 				plotAreaHeight = this._plotAreaHeight_p;
 
@@ -1643,7 +1641,7 @@ namespace Telsano.Graph
 				{
 					plotAreaMarginLeft = this._printSettings.PlotAreaMarginLeft;
 					plotAreaMarginTop = this._printSettings.PlotAreaMarginTop;
-					plotAreaBarderLw = this._printSettings.PlotAreaBorderLineWidth;
+					plotAreaBorderLineWidth = this._printSettings.PlotAreaBorderLineWidth;
 					seriesLineWidth = this._printSettings.SeriesLineWidth;
 					markerSize = this._printSettings.MarkerSize;
 					seriesCol = this._printSettings.SeriesColor;
@@ -1652,7 +1650,7 @@ namespace Telsano.Graph
 				{
 					plotAreaMarginLeft = this._printSettings_sync.PlotAreaMarginLeft;
 					plotAreaMarginTop = this._printSettings_sync.PlotAreaMarginTop;
-					plotAreaBarderLw = this._printSettings_sync.PlotAreaBorderLineWidth;
+					plotAreaBorderLineWidth = this._printSettings_sync.PlotAreaBorderLineWidth;
 					seriesLineWidth = this._printSettings_sync.SeriesLineWidth;
 					markerSize = this._printSettings_sync.MarkerSize;
 				}
@@ -1660,7 +1658,7 @@ namespace Telsano.Graph
 
 
 			//描画
-			g.SetClip(new RectangleF(printPlotAreaMarginLeft + plotAreaMarginLeft - plotAreaBarderLw, printPlotAreaMarginTop + plotAreaMarginTop - plotAreaBarderLw, plotAreaWidth + plotAreaBarderLw * 2.0f, plotAreaHeight + plotAreaBarderLw * 2.0f));
+			g.SetClip(new RectangleF(printLeft + plotAreaMarginLeft - plotAreaBorderLineWidth, printTop + plotAreaMarginTop - plotAreaBorderLineWidth, plotAreaWidth + plotAreaBorderLineWidth * 2.0f, plotAreaHeight + plotAreaBorderLineWidth * 2.0f));
 			// The number of items on this page, capped at the interval or, with cross-border, the
 			// interval plus one to draw the link to the next page's first point.
 			int itemCount = this._lastItemIndex - pageFirstItemIndex + 1;
@@ -1764,7 +1762,7 @@ namespace Telsano.Graph
 		{
 			// Page index times interval gives the first item, e.g. page 2 with interval 50 starts
 			// at item 100.
-			int pageFirstItemIndex = (int)(pageIndex * this._pageBreakInterval);
+			int pageFirstItemIndex = pageIndex * this._pageBreakInterval;
 			float printWidth = this._displayPanel.Size.Width;
 			float printHeight = this._displayPanel.Size.Height;
 			float printLeft = 0.0f;
@@ -1877,8 +1875,8 @@ namespace Telsano.Graph
 
 			// Pixels per item slot and per value unit; MaxValue > MinValue is kept by the setters,
 			// so valueSpace never divides by zero, but PageBreakInterval must already be positive.
-			float itemSpace = (float)plotAreaWidth / this._pageBreakInterval;
-			float valueSpace = (float)plotAreaHeight / (this._maxValue - this._minValue);
+			float itemSpace = plotAreaWidth / this._pageBreakInterval;
+			float valueSpace = plotAreaHeight / (this._maxValue - this._minValue);
 
 			float x = targetItemIndex * itemSpace;
 			// Y grows downward from MaxValue: with height 200, max 100 and min 0, value 25 lands
@@ -2059,38 +2057,38 @@ namespace Telsano.Graph
 			// e.X indexes the per-pixel map directly, so it must lie within 0..panel width-1; the
 			// map holds -1 for pixels that are not within the tolerance of any item position, and
 			// those clicks do nothing.
-			int seback = this._displayPanelPixelItemIndex[e.X];
-			if (0 <= seback)
+			int itemIndex = this._displayPanelPixelItemIndex[e.X];
+			if (0 <= itemIndex)
 			{
 				for (int seriesIndex = 0; seriesIndex < this._seriesCount; ++seriesIndex)
 				{
-					float value = this._values[seback, seriesIndex];
+					float value = this._values[itemIndex, seriesIndex];
 
-					if (this._valuesEnabled[seback, seriesIndex])
+					if (this._valuesEnabled[itemIndex, seriesIndex])
 					{
 						// The item is converted back to a page-relative offset by subtracting the
 						// current page's first item, so the hit test compares against the same Y
 						// the marker was drawn at on screen.
-						int tmp = (int)this.getValueDrawPointF(this._graphicsDisplayPanel, seback - _currentPageFirstItemIndex, value, true).Y;
+						int pointY = (int)this.getValueDrawPointF(this._graphicsDisplayPanel, itemIndex - _currentPageFirstItemIndex, value, true).Y;
 
 						// A hit needs the point's Y within the pixel tolerance of the click; with
 						// a tolerance of 2 that is a 5-pixel band, matching the 5-pixel column
 						// band used for X.
-						if (e.Y - this._itemIndexPixelTolerance <= tmp
-							&& tmp <= e.Y + this._itemIndexPixelTolerance)
+						if (e.Y - this._itemIndexPixelTolerance <= pointY
+							&& pointY <= e.Y + this._itemIndexPixelTolerance)
 						{
 
 							if (e.Button == MouseButtons.Left)
 							{
 								this._popupInfoLabel.Text = _seriesName[seriesIndex] + " = " + value.ToString();
-								SizeF si = this._graphicsDisplayPanel.MeasureString(this._popupInfoLabel.Text, this._popupInfoLabel.Font);
+								SizeF popupSize = this._graphicsDisplayPanel.MeasureString(this._popupInfoLabel.Text, this._popupInfoLabel.Font);
 
 								//ラベルオブジェクトへの値の設定
 								this._popupInfoLabel.Left = e.X;
 								// Half the text height is added as horizontal padding, e.g. text
 								// 60x14 gives a width of 67.
-								this._popupInfoLabel.Width = (int)(si.Width + si.Height * 0.5f);
-								this._popupInfoLabel.Height = (int)(si.Height * 1.2f);
+								this._popupInfoLabel.Width = (int)(popupSize.Width + popupSize.Height * 0.5f);
+								this._popupInfoLabel.Height = (int)(popupSize.Height * 1.2f);
 
 								//右端を表示描画外にならないように補正
 								if (this._displayPanel.Width < this._popupInfoLabel.Left + this._popupInfoLabel.Width)
