@@ -6,8 +6,8 @@ Module Example
     <STAThread()> _
     Sub Main()
         Dim form As New Form With {.Text = "Graph and preview example", .ClientSize = New Size(640, 400)}
-        ' Part 005 holds a graph control of the same full name, so this library's own is created
-        ' from its assembly and used late-bound.
+        ' The referenced edition holds a graph control of the same full name, so this library's own
+        ' is created from its assembly and used late-bound.
         Dim graph As Object = Activator.CreateInstance(GetType(Telsano.FormPreview01).Assembly.GetType("Telsano.Graph.AwGraph"))
         graph.Dock = DockStyle.Fill
         graph.PageBreakInterval = 10

@@ -78,13 +78,13 @@ Public Class FormPreview02
         ByVal e As Telsano.PrintPreview.AwGraphicsEventArgs) _
         Handles awPrintPreview1.CurrentPageChanged
         '
-        Dim index1 As Integer = e.PageNumber * 2
-        ' index2 is 2n-1 and index1 is 2n, so sheet 1 draws graphs 0 and 1, and sheet 3 draws
-        ' graphs 4 and 5.
-        Dim index2 As Integer = index1 - 1
-        _graphBuild.PrintGraph(e.Graphics, index2 - 1, New PointF(15, 15), New SizeF(180, 128.5F))
+        Dim lowerGraphNumber As Integer = e.PageNumber * 2
+        ' The upper graph is number 2n-1 and the lower one 2n, so sheet 1 draws graphs 0 and 1,
+        ' and sheet 3 draws graphs 4 and 5.
+        Dim upperGraphNumber As Integer = lowerGraphNumber - 1
+        _graphBuild.PrintGraph(e.Graphics, upperGraphNumber - 1, New PointF(15, 15), New SizeF(180, 128.5F))
         ' The lower graph starts at 15 + 128.5 + 10 = 153.5, leaving a gap of 10 below the upper
         ' one.
-        _graphBuild.PrintGraph(e.Graphics, index1 - 1, New PointF(15, 153.5F), New SizeF(180, 128.5F))
+        _graphBuild.PrintGraph(e.Graphics, lowerGraphNumber - 1, New PointF(15, 153.5F), New SizeF(180, 128.5F))
     End Sub
 End Class
