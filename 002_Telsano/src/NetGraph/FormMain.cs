@@ -99,36 +99,36 @@ namespace NetGraph
 										// comma-separated series values. For example
 										// "12:00:01\t50.5,,-3" gives item text "12:00:01", series
 										// 0 = 50.5, series 1 left empty and series 2 = -3.
-										string[] da = textReader.ReadString().Split('\t');
-										string[] db = da[1].Split(',');
+										string[] itemFields = textReader.ReadString().Split('\t');
+										string[] seriesValues = itemFields[1].Split(',');
 
 										// The series count is taken from the first row only. It
 										// can grow to fit the file but is never reduced below the
 										// current count.
 										if (firstDataFlag == false)
 										{
-											if (awGraph1.SeriesCount < db.Length)
+											if (awGraph1.SeriesCount < seriesValues.Length)
 											{
-												awGraph1.SeriesCount = db.Length;
+												awGraph1.SeriesCount = seriesValues.Length;
 											}
 											firstDataFlag = true;
 										}
 
 										for (int i = 0; i < awGraph1.SeriesCount; i++)
 										{
-											if (i < db.Length)
+											if (i < seriesValues.Length)
 											{
 												// An empty field leaves that cell without a value,
 												// so gaps written by writeData survive a round trip.
 												// Values use the invariant culture, as writeData
 												// writes them, so a decimal comma never splits one.
-												if (db[i] != "")
+												if (seriesValues[i] != "")
 												{
-													awGraph1.SetValue(index, i, float.Parse(db[i], System.Globalization.CultureInfo.InvariantCulture), false);
+													awGraph1.SetValue(index, i, float.Parse(seriesValues[i], System.Globalization.CultureInfo.InvariantCulture), false);
 												}
 											}
 										}
-										awGraph1.SetItemText(index, da[0], false);
+										awGraph1.SetItemText(index, itemFields[0], false);
 										index++;
 									}
 								}

@@ -103,7 +103,8 @@ namespace NetGraph
 			this.awPrintPreview1.PreviewScale = 1.0F;
 			this.awPrintPreview1.Size = new System.Drawing.Size(793, 574);
 			this.awPrintPreview1.TabIndex = 0;
-			// 005's event types share their full names with 002's own, so the handler is a lambda.
+			// The preview's event types share their full names with this program's own, so the
+			// handler is a lambda.
 			this.awPrintPreview1.CurrentPageChanged += (sender, e) => DrawPage(e.Graphics, e.PageNumber);
 			//
 			// FormPreview01

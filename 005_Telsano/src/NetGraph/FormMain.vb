@@ -99,23 +99,23 @@ Namespace NetGraph
                                 While xtr.Read()
                                     If xtr.Name = "d" Then
 
-                                        Dim array0() As String
+                                        Dim itemFields() As String
                                         ' Each row is "itemText<TAB>v1,v2,v3". For example,
                                         ' "12:00:01<TAB>50.5,,-3.2" gives the text "12:00:01" and
                                         ' the values {"50.5", "", "-3.2"}.
-                                        array0 = xtr.ReadString.Split(ControlChars.Tab)
+                                        itemFields = xtr.ReadString.Split(ControlChars.Tab)
 
-                                        Dim array1() As String
+                                        Dim seriesValues() As String
                                         ' A row without a tab throws here. Rows read before it
                                         ' stay in the graph, and the result is False.
-                                        array1 = array0(1).Split(CChar(","))
+                                        seriesValues = itemFields(1).Split(CChar(","))
 
                                         ' The series count comes from the first row only, and it
                                         ' only grows. Later rows with more fields have their extra
                                         ' values dropped.
                                         If Not (isSeriesInitialize) Then
-                                            If awGraph1.SeriesCount < array1.Length Then
-                                                awGraph1.SeriesCount = array1.Length
+                                            If awGraph1.SeriesCount < seriesValues.Length Then
+                                                awGraph1.SeriesCount = seriesValues.Length
                                             End If
 
                                             isSeriesInitialize = True
@@ -123,21 +123,21 @@ Namespace NetGraph
 
                                         ' Read the value data.
                                         For n As Integer = 0 To awGraph1.SeriesCount - 1
-                                            If n < array1.Length Then
+                                            If n < seriesValues.Length Then
                                                 ' An empty field leaves that point unset. This
                                                 ' matches the empty fields writeData produces for
                                                 ' NaN.
-                                                If array1(n) <> "" Then
+                                                If seriesValues(n) <> "" Then
                                                     ' Single.Parse and the ToString in writeData both
                                                     ' use the invariant culture, whose decimal point
                                                     ' is not the field separator.
-                                                    awGraph1.SetValue(i, n, Single.Parse(array1(n), Globalization.CultureInfo.InvariantCulture), False)
+                                                    awGraph1.SetValue(i, n, Single.Parse(seriesValues(n), Globalization.CultureInfo.InvariantCulture), False)
                                                 End If
                                             End If
                                         Next
 
                                         ' Read the text data.
-                                        awGraph1.SetItemText(i, array0(0), False)
+                                        awGraph1.SetItemText(i, itemFields(0), False)
 
                                         ' Rows are numbered in file order from 0. Item indices in
                                         ' the file are not stored.
@@ -302,26 +302,26 @@ Namespace NetGraph
                 ' example, -72.4 plus 20 gives -52.4. This keeps the walk inside the -100 to 100
                 ' axis set by radioValueRange1.
                 If (_currentItemValue1 <= -70.0F) Then
-                    _currentItemValue1 += _random.Next(9, 36)
+                    _currentItemValue1 += _random.Next(RANDOM_DEFAULT, RANDOM_DEFAULT * 4)
                     _itemPlus1 = 11
                 ElseIf (70.0F <= _currentItemValue1) Then
-                    _currentItemValue1 -= _random.Next(9, 36)
+                    _currentItemValue1 -= _random.Next(RANDOM_DEFAULT, RANDOM_DEFAULT * 4)
                     _itemPlus1 = 7
                 End If
 
                 If (_currentItemValue2 <= -70.0F) Then
-                    _currentItemValue2 += _random.Next(9, 36)
+                    _currentItemValue2 += _random.Next(RANDOM_DEFAULT, RANDOM_DEFAULT * 4)
                     _itemPlus2 = 11
                 ElseIf (70.0F <= _currentItemValue2) Then
-                    _currentItemValue2 -= _random.Next(9, 36)
+                    _currentItemValue2 -= _random.Next(RANDOM_DEFAULT, RANDOM_DEFAULT * 4)
                     _itemPlus2 = 7
                 End If
 
                 If (_currentItemValue3 <= -70.0F) Then
-                    _currentItemValue3 += _random.Next(9, 36)
+                    _currentItemValue3 += _random.Next(RANDOM_DEFAULT, RANDOM_DEFAULT * 4)
                     _itemPlus3 = 11
                 ElseIf (70.0F <= _currentItemValue3) Then
-                    _currentItemValue3 -= _random.Next(9, 36)
+                    _currentItemValue3 -= _random.Next(RANDOM_DEFAULT, RANDOM_DEFAULT * 4)
                     _itemPlus3 = 7
                 End If
 
@@ -500,7 +500,6 @@ Namespace NetGraph
             ini.WriteValue(Name, "radioCrossBorderTrue", radioCrossBorderTrue.Checked.ToString)
             ini.WriteValue(Name, "radioCrossBorderFalse", radioCrossBorderFalse.Checked.ToString)
             ini.WriteValue(Name, "radioColor1", radioColor1.Checked.ToString)
-            ini.WriteValue(Name, "radioColor2", radioColor2.Checked.ToString)
             ini.WriteValue(Name, "radioColor2", radioColor2.Checked.ToString)
             ini.WriteValue(Name, "radioValueRange1", radioValueRange1.Checked.ToString)
             ini.WriteValue(Name, "radioValueRange2", radioValueRange2.Checked.ToString)
