@@ -1259,34 +1259,34 @@ Public Class AwGraphBuild
     End Sub
     Private Sub drawLabels(ByVal g As Graphics, ByVal pageFirstItemIndex As Integer)
 
-        Dim upPageCount, downPageCount, pageIndex, lastItemIndex As Integer
+        Dim upLabelCount, downLabelCount, i, lastLabelIndex As Integer
         Dim baseValue As Decimal = _baseValue
         Dim upValue As Decimal = ToDecimal(_maxValue)
         Dim downValue As Decimal = ToDecimal(_minValue)
         Dim valueLabelInterval As Decimal = ToDecimal(_valueLabelInterval)
 
         ' ValueLabel
-        upPageCount = Math.Floor(System.Convert.ToDouble((upValue - baseValue) / valueLabelInterval))
+        upLabelCount = Math.Floor(System.Convert.ToDouble((upValue - baseValue) / valueLabelInterval))
         ' Abs keeps the count positive, since BaseValue never lies below MinValue.
-        downPageCount = Math.Floor(System.Convert.ToDouble(Abs(downValue - baseValue) / valueLabelInterval))
+        downLabelCount = Math.Floor(System.Convert.ToDouble(Abs(downValue - baseValue) / valueLabelInterval))
 
-        For pageIndex = 0 To upPageCount
-            drawLabels_ValueLabel(g, System.Convert.ToSingle(baseValue + valueLabelInterval * pageIndex))
+        For i = 0 To upLabelCount
+            drawLabels_ValueLabel(g, System.Convert.ToSingle(baseValue + valueLabelInterval * i))
         Next
-        For pageIndex = 1 To downPageCount
-            drawLabels_ValueLabel(g, System.Convert.ToSingle(baseValue - valueLabelInterval * pageIndex))
+        For i = 1 To downLabelCount
+            drawLabels_ValueLabel(g, System.Convert.ToSingle(baseValue - valueLabelInterval * i))
         Next
 
         ' ItemLabel
         If _crossBorder = True Then
-            lastItemIndex = pageFirstItemIndex + _pageBreakInterval
+            lastLabelIndex = pageFirstItemIndex + _pageBreakInterval
         Else
-            lastItemIndex = pageFirstItemIndex + _pageBreakInterval - 1
+            lastLabelIndex = pageFirstItemIndex + _pageBreakInterval - 1
         End If
-        For pageIndex = pageFirstItemIndex To lastItemIndex Step _itemLabelInterval
+        For i = pageFirstItemIndex To lastLabelIndex Step _itemLabelInterval
             ' Items past LastItemIndex on the last page are skipped.
-            If pageIndex <= _lastItemIndex Then
-                drawLabels_ItemLabel(g, pageFirstItemIndex, pageIndex)
+            If i <= _lastItemIndex Then
+                drawLabels_ItemLabel(g, pageFirstItemIndex, i)
             End If
         Next
 
@@ -1298,7 +1298,6 @@ Public Class AwGraphBuild
     Private Sub drawLabels_ValueLabel(ByVal g As Graphics, ByVal targetValue As Single)
 
         ' ValueLabel
-        Dim valueDrawPos As PointF  ' instance of structure 構造体
         Dim valueLabelFontHeight, valueLabelOutPos_Y As Single
         Dim valueLabelOutWidth As Single
         Dim outSolidBrush As SolidBrush
@@ -1325,7 +1324,6 @@ Public Class AwGraphBuild
             End If
         End If
         outSolidBrush = New SolidBrush(valueLabelColor)
-        valueDrawPos = getValueDrawPointF(g, 0, _baseValue, False)
         ' Set by drawGraph, on the same Graphics, before this runs.
         valueLabelFontHeight = _valueLabelFontHeight
         valueLabelOutPos_Y = getValueDrawPointF(g, 0, targetValue, False).Y
@@ -1348,7 +1346,6 @@ Public Class AwGraphBuild
         Dim plotAreaMarginTop, itemLabelGap As Single
         Dim itemLabelFont As Font
         Dim itemLabelColor As Color
-        Dim valueDrawPos As PointF
 
         graphPrintOffset_Y = 0
         plotAreaWidth = _plotAreaWidth
@@ -1373,11 +1370,10 @@ Public Class AwGraphBuild
             End If
         End If
         outSolidBrush = New SolidBrush(itemLabelColor)
-        valueDrawPos = getValueDrawPointF(g, 0, _baseValue, False)
         ' 出力位置(Y座標)
         itemLabelFontHeight = _itemLabelFontHeight
         ' 出力ボックス(X座標)
-        itemLabelOutWidth = CType(plotAreaWidth, Single) / _pageBreakInterval
+        itemLabelOutWidth = plotAreaWidth / _pageBreakInterval
         ' The box spans the slots between two labels plus 10%. Example: 40-pixel slots and
         ' ItemLabelInterval 2 give 88 pixels, starting 44 pixels left of the point.
         itemLabelOutWidth = itemLabelOutWidth * _itemLabelInterval * 1.1F ' 10%多めに隙間を空ける
@@ -1462,7 +1458,7 @@ Public Class AwGraphBuild
 
         If 0 < itemCount Then
 
-            Dim tmpBrush As SolidBrush
+            Dim markerBrush As SolidBrush
             Dim plotDrawPos(,) As PointF
             Dim itemIndex, seriesIndex As Integer
 
@@ -1495,12 +1491,12 @@ Public Class AwGraphBuild
                     If _valuesEnabled(pageFirstItemIndex + itemIndex, seriesIndex) = True Then
                         ' A zero marker width or height draws no markers.
                         If (0 < markerSize.Width) AndAlso (0 < markerSize.Height) Then
-                            tmpBrush = New SolidBrush(seriesColor(seriesIndex))
-                            g.FillRectangle(tmpBrush, _
+                            markerBrush = New SolidBrush(seriesColor(seriesIndex))
+                            g.FillRectangle(markerBrush, _
                                             plotDrawPos(itemIndex, seriesIndex).X - markerSize.Width * 0.5F, _
                                             plotDrawPos(itemIndex, seriesIndex).Y - markerSize.Height * 0.5F, _
                                             markerSize.Width, markerSize.Height)
-                            tmpBrush.Dispose()
+                            markerBrush.Dispose()
                         End If
                     End If
                 Next
@@ -1640,7 +1636,7 @@ Public Class AwGraphBuild
     Private Function getValueDrawPointF(ByVal g As Graphics, ByVal targetItemIndex As Integer, _
                                         ByVal targetValue As Single, _
                                         ByVal permitOffset As Boolean) As PointF
-        Dim itemBoxWidthHalf As Single
+        Dim itemBoxWidth As Single
         Dim plotDrawPos_X, plotDrawPos_Y As Single
         Dim graphPrintOffset_X, graphPrintOffset_Y As Single
         Dim rateAdjustPos As Single
@@ -1670,19 +1666,19 @@ Public Class AwGraphBuild
         ' One item slot is plotAreaWidth / pageBreakInterval wide. Example: a 400-pixel plot area
         ' with PageBreakInterval 10 gives 40, so item 3 starts at x = 120 before margins are
         ' added.
-        itemBoxWidthHalf = plotAreaWidth / _pageBreakInterval
+        itemBoxWidth = plotAreaWidth / _pageBreakInterval
         ' plotDrawPos_X.1 XPosを仮置
         rateAdjustPos = (plotAreaHeight) / (_maxValue - _minValue)
-        plotDrawPos_X = (targetItemIndex * itemBoxWidthHalf)
+        plotDrawPos_X = (targetItemIndex * itemBoxWidth)
         plotDrawPos_Y = (_maxValue - targetValue) * rateAdjustPos    ' P.-2 Upper palt Max
         ' plotDrawPos_X.2 +offset
         plotDrawPos_X += graphPrintOffset_X + plotAreaMarginLeft
         plotDrawPos_Y += graphPrintOffset_Y + plotAreaMarginTop
         ' plotDrawPos_X.3 付加offset
         If (_crossBorder = False) AndAlso permitOffset = True Then
-            Dim itemBoxWidth As Single
-            itemBoxWidth = itemBoxWidthHalf * 0.5F
-            plotDrawPos_X += itemBoxWidth
+            Dim itemBoxWidthHalf As Single
+            itemBoxWidthHalf = itemBoxWidth * 0.5F
+            plotDrawPos_X += itemBoxWidthHalf
         End If
 
         'retrun 構造体
