@@ -80,15 +80,15 @@ Public Class FormPreview02
     End Sub
 
     Private Sub awPrintPreview1_CurrentPageChanged(ByVal sender As Object, ByVal e As AwGraphicsEventArgs) Handles awPrintPreview1.CurrentPageChanged
-        Dim pageindex As Integer
+        Dim upperGraphNumber As Integer
         ' Page n holds charts 2n-2 and 2n-1, so page 3 draws indexes 4 and 5. With an odd chart
         ' count, the second index on the last page is one past the last chart.
-        pageindex = (e.PageNumber * 2) - 1
+        upperGraphNumber = (e.PageNumber * 2) - 1
         ' Frames stack: 15 + 128.5 = 143.5, a 10 gap to 153.5, then 153.5 + 128.5 + 15 = 297;
         ' across, 15 + 180 + 15 = 210.
-        _graphBuild.PrintGraph(e.Graphics, pageindex - 1, _
+        _graphBuild.PrintGraph(e.Graphics, upperGraphNumber - 1, _
             New PointF(15, 15), New SizeF(180, 128.5F))
-        _graphBuild.PrintGraph(e.Graphics, pageindex, _
+        _graphBuild.PrintGraph(e.Graphics, upperGraphNumber, _
             New PointF(15, 153.5F), New SizeF(180, 128.5F))
     End Sub
 

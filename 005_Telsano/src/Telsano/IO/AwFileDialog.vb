@@ -77,9 +77,7 @@ Namespace Telsano.IO
             Return GetSaveFileName(Nothing, title, initialDirectory, fileName, filter)
         End Function
         Overloads Public Shared Function GetSaveFileName(ByVal owner As IWin32Window, ByVal title As String, ByVal initialDirectory As String, ByVal fileName As String, ByVal filter As String) As String
-            ' Named fileName2 because Visual Basic names ignore case, and fileName is already the
-            ' parameter.
-            Dim fileName2 As String = ""
+            Dim selectedFileName As String = ""
             Dim dlgSave As New SaveFileDialog
             If title <> "" Then dlgSave.Title = title
             If initialDirectory <> "" Then dlgSave.InitialDirectory = initialDirectory
@@ -97,9 +95,9 @@ Namespace Telsano.IO
                 result = dlgSave.ShowDialog()
             End If
             If result = DialogResult.OK Then
-                fileName2 = dlgSave.FileName
+                selectedFileName = dlgSave.FileName
             End If
-            Return fileName2
+            Return selectedFileName
         End Function
 
         Private Sub New()

@@ -47,15 +47,13 @@ Public Class AwPaperSizeF
     ''' Only this dimension is restored, and the other keeps its current value.
     ''' </summary>
     Private Sub ResetWidth()
-        Dim tmp As New SizeF(Me._defaultWidth, _sizeF.Height)
-        _sizeF = tmp
+        _sizeF = New SizeF(Me._defaultWidth, _sizeF.Height)
     End Sub
     Private Function ShouldSerializeHeight() As Boolean
         Return _sizeF.Width <> _defaultWidth Or _sizeF.Height <> _defaultHeight
     End Function
     Private Sub ResetHeight()
-        Dim tmp As New SizeF(_sizeF.Width, Me._defaultHeight)
-        _sizeF = tmp
+        _sizeF = New SizeF(_sizeF.Width, Me._defaultHeight)
     End Sub
 End Class
 End Namespace

@@ -229,11 +229,10 @@ Namespace Telsano.PrintPreview
                 Return Me.panelToolbar.Visible
             End Get
             Set(ByVal Value As Boolean)
-                Dim defualt_visible As Boolean = True
                 Me.panelToolbar.Visible = Value
                 ' 23 is the height of panelToolbar. Without the toolbar, the page area takes the
                 ' control's full height.
-                If Value = defualt_visible Then
+                If Value Then
                     Me.panelBase.Top = 23
                     Me.panelBase.Height = Me.Height - 23
                 Else
@@ -516,8 +515,8 @@ Namespace Telsano.PrintPreview
             setScrollBar()
             ' The saved scroll fractions are re-applied to the new scroll ranges, so zooming keeps
             ' the view at the same relative place on the page.
-            Me.scrollHorizontal(CInt(CInt(Me.hScrollBar.Maximum - Me.hScrollBar.LargeChange) * Me._hScrollPos))
-            Me.scrollVertical(CInt(CInt(Me.vScrollBar.Maximum - Me.vScrollBar.LargeChange) * Me._vScrollPos))
+            Me.scrollHorizontal(CInt((Me.hScrollBar.Maximum - Me.hScrollBar.LargeChange) * Me._hScrollPos))
+            Me.scrollVertical(CInt((Me.vScrollBar.Maximum - Me.vScrollBar.LargeChange) * Me._vScrollPos))
             Me.revisePagePos()
 
             picturePage.Refresh()
@@ -897,7 +896,7 @@ Namespace Telsano.PrintPreview
             Dim tran_origin As New Matrix()
             ' Shifts the origin back by the printer's unprintable margin, in millimetres, so the
             ' host's coordinates measure from the paper edge rather than from the printable area.
-            tran_origin.Translate(CSng(-printerInfo.OffsetX), CSng(-printerInfo.OffsetY))
+            tran_origin.Translate(-printerInfo.OffsetX, -printerInfo.OffsetY)
             tran_origin.Scale(1, 1)
             e.Graphics.MultiplyTransform(tran_origin, MatrixOrder.Append)
             tran_origin.Dispose()
@@ -1278,7 +1277,7 @@ Namespace Telsano.PrintPreview
                     ' a part that is not a number, throws.
                     If culture Is Nothing Then culture = CultureInfo.CurrentCulture
                     Dim ss() As String = s.Split(culture.TextInfo.ListSeparator.ToCharArray())
-                    Dim pp As New AwPaperSizeF(210, 297)
+                    Dim pp As New AwPaperSizeF(A4_WIDTH, A4_HEIGHT)
                     pp.Width = Single.Parse(ss(0).Trim(), culture)
                     pp.Height = Single.Parse(ss(1).Trim(), culture)
                     Return pp

@@ -6,7 +6,7 @@ Public Class AwIni
     ''' <summary>
     ''' The ANSI entry points are used, so text passes through the system code page.
     ''' </summary>
-    <DllImport("kernel32.dll", EntryPoint:="GetPrivateProfileStringA")> Private Shared Function GetPrivateProfileString(ByVal lpAppNameas As String, ByVal lpkeyName As String, ByVal lpDefault As String, ByVal lpReturnedstringas As StringBuilder, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
+    <DllImport("kernel32.dll", EntryPoint:="GetPrivateProfileStringA")> Private Shared Function GetPrivateProfileString(ByVal lpAppName As String, ByVal lpkeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As StringBuilder, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
     End Function
     <DllImport("kernel32.dll", EntryPoint:="WritePrivateProfileStringA")> Private Shared Function WritePrivateProfileString(ByVal lpApplicationName As String, ByVal lpkeyName As String, ByVal lpstring As String, ByVal lpFileName As String) As Integer
     End Function
