@@ -966,7 +966,7 @@ namespace Telsano.Graph
 			// serialized and (3, 3) is not. The 3 here must stay equal to the value in
 			// ResetMarkerSize. The single | evaluates both sides, which has no effect on the
 			// result for these comparisons.
-			return ((!(this._graphBuild.MarkerSize.Width == 3)) | (!(this._graphBuild.MarkerSize.Height == 3)));
+			return this._graphBuild.MarkerSize.Width != 3 || this._graphBuild.MarkerSize.Height != 3;
 		}
 
 
