@@ -485,9 +485,7 @@ namespace Start
 			this.radioGrade1.Enabled = _enabled_PE;
 			this.radioGrade1.Checked = _enabled_PE;
 
-			string asmName = ASSEMBLY_NAME;
-
-			switch( (int)AssemblyClassification.hash_assemblyname2accessor[asmName] )
+			switch( (int)AssemblyClassification.hash_assemblyname2accessor[ASSEMBLY_NAME] )
 			{
 				case 0: _PE_Type = FREE; _SE_Type = FREE; _LE_Type = FREE; _MDAC = true; _Jet = true; break;
 				case 1: _PE_Type = FREE; _SE_Type = FREE; _LE_Type = FREE; _MDAC = true; _Jet = true; break;
