@@ -212,9 +212,6 @@ Namespace PrintPreview
 		Private Const LT_HEIGHT As Single = 279.4F
 		Private Const LG_WIDTH As Single = 215.9F
 		Private Const LG_HEIGHT As Single = 355.6F
-		''' <summary>
-		''' PC_WIDTH is 100, and it also serves as the percent factor for the scale text box.
-		''' </summary>
 		Private Const PC_WIDTH As Single = 100.0F
 		Private Const PC_HEIGHT As Single = 148.0F
 
@@ -444,8 +441,8 @@ Namespace PrintPreview
 				ElseIf _scale(_scale.GetUpperBound(0)) < _previewScale Then
 					_previewScale = _scale(_scale.GetUpperBound(0))
 				End If
-				' PC_WIDTH is 100, so the box shows a percent: 1.25 shows as "125".
-				textScale.Text = Convert.ToString(_previewScale * PC_WIDTH)
+				' The box shows a percent: 1.25 shows as "125".
+				textScale.Text = Convert.ToString(_previewScale * 100)
 
 				setPreviewPage()
 			End Set
@@ -962,7 +959,7 @@ Namespace PrintPreview
 				idx = 0
 			End If
 			_previewScale = _scale(idx)
-			textScale.Text = Convert.ToString(_previewScale * PC_WIDTH)
+			textScale.Text = Convert.ToString(_previewScale * 100)
 
 			setPreviewPage()
 
@@ -989,7 +986,7 @@ Namespace PrintPreview
 				idx = _scale.GetUpperBound(0)
 			End If
 			_previewScale = _scale(idx)
-			textScale.Text = Convert.ToString(_previewScale * PC_WIDTH)
+			textScale.Text = Convert.ToString(_previewScale * 100)
 
 			setPreviewPage()
 
@@ -1182,7 +1179,7 @@ Namespace PrintPreview
 			Try
 				' The text is a percent, so "150" gives 1.5. Text that does not parse keeps the
 				' previous scale, and the setter below clamps and redraws.
-				_previewScale = Convert.ToSingle(textScale.Text) / PC_WIDTH
+				_previewScale = Convert.ToSingle(textScale.Text) / 100
 			Catch
 				' ignore exception
 			End Try

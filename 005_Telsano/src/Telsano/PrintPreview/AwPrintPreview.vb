@@ -298,9 +298,8 @@ Namespace Telsano.PrintPreview
                     Me._previewScale = Me._scale(Me._scale.GetUpperBound(0))
                 End If
 
-                ' PC_WIDTH is 100 here, so this shows the scale as a percent: 1.25 is shown as
-                ' 125.
-                Me.textScale.Text = Convert.ToString(Me._previewScale * PC_WIDTH)
+                ' This shows the scale as a percent: 1.25 is shown as 125.
+                Me.textScale.Text = Convert.ToString(Me._previewScale * 100)
 
                 Me.setPreviewPage()
             End Set
@@ -791,7 +790,7 @@ Namespace Telsano.PrintPreview
                         idx = 0
                     End If
                     Me._previewScale = Me._scale(idx)
-                    Me.textScale.Text = Convert.ToString(Me._previewScale * PC_WIDTH)
+                    Me.textScale.Text = Convert.ToString(Me._previewScale * 100)
                     Me.setPreviewPage()
             End Select
             Me.textDummy.Focus()
@@ -819,7 +818,7 @@ Namespace Telsano.PrintPreview
                         idx = Me._scale.GetUpperBound(0)
                     End If
                     Me._previewScale = Me._scale(idx)
-                    Me.textScale.Text = Convert.ToString(Me._previewScale * PC_WIDTH)
+                    Me.textScale.Text = Convert.ToString(Me._previewScale * 100)
                     Me.setPreviewPage()
                 Case PRINT_BTN
                     Me.Print()
@@ -1024,7 +1023,7 @@ Namespace Telsano.PrintPreview
                 ' Text that is not a number leaves the scale unchanged. The value then goes back
                 ' through PreviewScale, so it is clamped to 20% to 500% and the text box is
                 ' rewritten.
-                Me._previewScale = Convert.ToSingle(Me.textScale.Text) / PC_WIDTH
+                Me._previewScale = Convert.ToSingle(Me.textScale.Text) / 100
             Catch
             End Try
             Me.PreviewScale = Me._previewScale
