@@ -319,11 +319,10 @@ Namespace Telsano.PrintPreview
         ''' Displays the printing dialog that can specify the number of copies to print and the printer to use.
         ''' </summary>
         Public Sub Print()
-            Dim isPrintToFile As Boolean = True
             Dim currentPageNum As Integer = Me._currentPageNum
             Dim dlg_print As New AwDlgPrint(Me.printDocument.PrinterSettings, Me._pageCount, Me._currentPageNum)
             If dlg_print.ShowDialog() = DialogResult.OK Then
-                If Me.printDocument.PrinterSettings.PrintToFile = isPrintToFile Then
+                If Me.printDocument.PrinterSettings.PrintToFile Then
                     Dim outputFileName As String = Telsano.IO.AwFileDialog.GetSaveFileName("Save", "", Me.printDocument.DocumentName, "Print data files (*.prn)|*.prn|All files (*.*)|*.*")
                     ' An empty name means the save dialog was cancelled, and nothing is printed.
                     If outputFileName = "" Then Return
@@ -417,10 +416,9 @@ Namespace Telsano.PrintPreview
 
 #Region "Private Method"
         Protected Overrides Sub OnMouseWheel(ByVal e As System.Windows.Forms.MouseEventArgs)
-            Dim isPosHorizontal As Boolean = True
             Dim pos As Single
 
-            If Me._hsbWheelScroll = isPosHorizontal Then
+            If Me._hsbWheelScroll Then
                 ' One wheel notch reports a Delta of 120 and moves one SmallChange. A forward turn
                 ' gives a positive Delta and scrolls toward the start. The wheel scrolls
                 ' horizontally only while the pointer is over the horizontal bar.
@@ -859,8 +857,6 @@ Namespace Telsano.PrintPreview
         End Sub
 
         Private Sub printDocument_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles printDocument.PrintPage
-            Dim isCollate As Boolean = True
-
             Dim printerInfo As New PrinterData(printDocument.PrinterSettings.PrinterName)
 
             ' default to all pages
@@ -907,7 +903,7 @@ Namespace Telsano.PrintPreview
             ' Copies and collation are handled here rather than by the printer, which Print set to
             ' one copy. With 2 copies of pages 1 to 3, collated output runs 1,2,3,1,2,3 and
             ' uncollated output runs 1,1,2,2,3,3.
-            If Me._collate = isCollate Then
+            If Me._collate Then
                 If Me._currentPageNum < endPage Then
                     Me._currentPageNum = Me._currentPageNum + 1
                     e.HasMorePages = True
@@ -938,10 +934,9 @@ Namespace Telsano.PrintPreview
 
         ' Dummy textbox to move the focus
         Private Sub textDummy_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles textDummy.KeyDown
-            Dim isCanOperation As Boolean = True
             ' Shortcuts need Ctrl held and at least one page. Each one goes through the same
             ' toolbar handler as the matching button.
-            If 0 < Me._pageCount AndAlso e.Control = isCanOperation Then
+            If 0 < Me._pageCount AndAlso e.Control Then
                 Select Case e.KeyCode
                     Case Keys.Home
                         Me.toolBar1_ButtonClick(Nothing, New ToolBarButtonClickEventArgs(Me.toolBar1.Buttons(FIRST_BTN)))
@@ -965,8 +960,7 @@ Namespace Telsano.PrintPreview
         End Sub
 
         Private Sub textDummy_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles textDummy.KeyPress
-            Dim cancel As Boolean = True
-            If Me._keyCancelRequested = cancel Then
+            If Me._keyCancelRequested Then
                 e.Handled = True
                 Me._keyCancelRequested = False
             End If
@@ -984,8 +978,7 @@ Namespace Telsano.PrintPreview
         End Sub
 
         Private Sub textPageNum_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles textPageNum.KeyPress
-            Dim cancel As Boolean = True
-            If Me._keyCancelRequested = cancel Then
+            If Me._keyCancelRequested Then
                 e.Handled = True
                 Me._keyCancelRequested = False
             End If
@@ -1011,8 +1004,7 @@ Namespace Telsano.PrintPreview
         End Sub
 
         Private Sub textScale_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles textScale.KeyPress
-            Dim cancel As Boolean = True
-            If Me._keyCancelRequested = cancel Then
+            If Me._keyCancelRequested Then
                 e.Handled = True
                 Me._keyCancelRequested = False
             End If
@@ -1068,17 +1060,16 @@ Namespace Telsano.PrintPreview
         End Sub
 
         Private Sub picturePage_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picturePage.MouseMove
-            Dim isEnabled As Boolean = True
 
             If e.Button = MouseButtons.Left Then
-                If Me.hScrollBar.Enabled = isEnabled Then
+                If Me.hScrollBar.Enabled Then
                     ' e.X is measured inside picturePage, which moves as it scrolls. After each
                     ' step the pointer is back near the press point, so the page follows the
                     ' pointer.
                     Me.scrollHorizontal(Me.hScrollBar.Value + (Me._mouseDownX - e.X))
                     Me._hScrollPos = Me.hScrollBar.Value / (Me.hScrollBar.Maximum - Me.hScrollBar.LargeChange)
                 End If
-                If Me.vScrollBar.Enabled = isEnabled Then
+                If Me.vScrollBar.Enabled Then
                     Me.scrollVertical(Me.vScrollBar.Value + (Me._mouseDownY - e.Y))
                     Me._vScrollPos = Me.vScrollBar.Value / (Me.vScrollBar.Maximum - Me.vScrollBar.LargeChange)
                 End If
