@@ -527,49 +527,49 @@ Namespace Telsano.PrintPreview
 
             ' Sizes here are in hundredths of an inch, the unit of PaperSize.Width and Height; A4
             ' is 8.27 by 11.69 inches. These defaults apply to any kind not listed below.
-            Dim addWidth As Integer = 827
-            Dim addHeight As Integer = 1169
+            Dim wantedWidth As Integer = 827
+            Dim wantedHeight As Integer = 1169
             Dim isFound As Boolean = False
 
             Select Case _paperKind
                 Case AwPaperKind.A3
-                    addWidth = 1169
-                    addHeight = 1654
+                    wantedWidth = 1169
+                    wantedHeight = 1654
                 Case AwPaperKind.A4
-                    addWidth = 827
-                    addHeight = 1169
+                    wantedWidth = 827
+                    wantedHeight = 1169
                 Case AwPaperKind.A5
-                    addWidth = 583
-                    addHeight = 827
+                    wantedWidth = 583
+                    wantedHeight = 827
                 Case AwPaperKind.A6
-                    addWidth = 413
-                    addHeight = 583
+                    wantedWidth = 413
+                    wantedHeight = 583
                 Case AwPaperKind.B3
-                    addWidth = 1433
-                    addHeight = 2028
+                    wantedWidth = 1433
+                    wantedHeight = 2028
                 Case AwPaperKind.B4
-                    addWidth = 1012
-                    addHeight = 1433
+                    wantedWidth = 1012
+                    wantedHeight = 1433
                 Case AwPaperKind.B5
-                    addWidth = 717
-                    addHeight = 1012
+                    wantedWidth = 717
+                    wantedHeight = 1012
                 Case AwPaperKind.B6
-                    addWidth = 504
-                    addHeight = 717
+                    wantedWidth = 504
+                    wantedHeight = 717
                 Case AwPaperKind.Letter
-                    addWidth = 850
-                    addHeight = 1100
+                    wantedWidth = 850
+                    wantedHeight = 1100
                 Case AwPaperKind.Legal
-                    addWidth = 850
-                    addHeight = 1400
+                    wantedWidth = 850
+                    wantedHeight = 1400
                 Case AwPaperKind.Postcard
-                    addWidth = 394
-                    addHeight = 583
+                    wantedWidth = 394
+                    wantedHeight = 583
                 Case AwPaperKind.Custom
                     ' Millimetres become hundredths of an inch: a 100 mm side gives 100 / 25.4 *
                     ' 100 = 393.7, rounded to 394.
-                    addWidth = CInt(Me._cs.ToInch(AwScale.Millimeter, _paperSize.Width) * 100)
-                    addHeight = CInt(Me._cs.ToInch(AwScale.Millimeter, _paperSize.Height) * 100)
+                    wantedWidth = CInt(Me._cs.ToInch(AwScale.Millimeter, _paperSize.Width) * 100)
+                    wantedHeight = CInt(Me._cs.ToInch(AwScale.Millimeter, _paperSize.Height) * 100)
             End Select
 
             Dim paperWidth As Integer
@@ -581,8 +581,8 @@ Namespace Telsano.PrintPreview
                 ' A printer size matches when both sides lie strictly within 1% of the wanted
                 ' size, which allows for rounding in the driver. For the A4 width that is between
                 ' 818.73 and 835.27. The first match in the printer's list wins.
-                If (addWidth * 0.99 < paperWidth AndAlso paperWidth < addWidth * 1.01) AndAlso _
-                        (addHeight * 0.99 < paperHeight AndAlso paperHeight < addHeight * 1.01) Then
+                If (wantedWidth * 0.99 < paperWidth AndAlso paperWidth < wantedWidth * 1.01) AndAlso _
+                        (wantedHeight * 0.99 < paperHeight AndAlso paperHeight < wantedHeight * 1.01) Then
                     Me.printDocument.DefaultPageSettings.PaperSize = printPaperSize
                     isFound = True
                     Exit For
