@@ -79,8 +79,8 @@ Public Class FormPreview02
         Handles awPrintPreview1.CurrentPageChanged
         '
         Dim lowerGraphNumber As Integer = e.PageNumber * 2
-        ' The upper graph is number 2n-1 and the lower one 2n, so sheet 1 draws graphs 0 and 1,
-        ' and sheet 3 draws graphs 4 and 5.
+        ' The upper graph is number 2n-1 and the lower one 2n, less one for the page index, so
+        ' sheet 1 draws page indices 0 and 1, and sheet 3 draws 4 and 5.
         Dim upperGraphNumber As Integer = lowerGraphNumber - 1
         _graphBuild.PrintGraph(e.Graphics, upperGraphNumber - 1, New PointF(15, 15), New SizeF(180, 128.5F))
         ' The lower graph starts at 15 + 128.5 + 10 = 153.5, leaving a gap of 10 below the upper
