@@ -980,19 +980,7 @@ namespace Telsano.Graph
 
 		public void PrintGraph(Graphics g, int pageIndex)
 		{
-			_graphPrintLocation = new PointF(0f, 0f);
-			_graphPrintSize = _paperSize;
-			// Print plot size is the target size minus the margins that place it: the print
-			// settings' when UsePrintSettings is true, else the sync print margins.
-			AwPrintSettings margins = _usePrintSettings ? _printSettings : _printSettings_sync;
-			_plotAreaWidth_p = _graphPrintSize.Width
-				- (margins.PlotAreaMarginLeft 
-				+ margins.PlotAreaMarginRight);
-			_plotAreaHeight_p = _graphPrintSize.Height
-				- (margins.PlotAreaMarginTop 
-				+ margins.PlotAreaMarginBottom);
-
-			this.drawGraph(g, pageIndex);
+			this.PrintGraph(g, pageIndex, new PointF(0f, 0f), _paperSize);
 		}
 
 		public void PrintGraph(Graphics g, int pageIndex, PointF location,
@@ -1000,6 +988,8 @@ namespace Telsano.Graph
 		{
 			_graphPrintLocation = location;
 			_graphPrintSize = size;
+			// Print plot size is the target size minus the margins that place it: the print
+			// settings' when UsePrintSettings is true, else the sync print margins.
 			AwPrintSettings margins = _usePrintSettings ? _printSettings : _printSettings_sync;
 			_plotAreaWidth_p = _graphPrintSize.Width
 				- (margins.PlotAreaMarginLeft 

@@ -917,12 +917,7 @@ Public Class AwGraphBuild
     ''' must be set before drawGraph.
     ''' </summary>
     Public Overloads Sub PrintGraph(ByVal g As System.Drawing.Graphics, ByVal pageIndex As Integer)
-        _graphPrintLocation = New PointF(0, 0)
-        _graphPrintSize = _paperSize
-        Dim margins As AwPrintSettings = If(_usePrintSettings, _printSettings, _printSettings_sync)
-        _plotAreaWidth_p = _graphPrintSize.Width - (margins.PlotAreaMarginLeft + margins.PlotAreaMarginRight)
-        _plotAreaHeight_p = _graphPrintSize.Height - (margins.PlotAreaMarginTop + margins.PlotAreaMarginBottom)
-        drawGraph(g, pageIndex)
+        PrintGraph(g, pageIndex, New PointF(0, 0), _paperSize)
     End Sub
     Public Overloads Sub PrintGraph(ByVal g As System.Drawing.Graphics, ByVal pageIndex As Integer, _
                                     ByVal location As PointF, ByVal size As SizeF)
